@@ -1,0 +1,22 @@
+Namespace TableEditor
+''' <summary>
+''' 非クエリSQL編集フォーム
+''' </summary>
+Public Class TESetupNonQueryForm
+    Inherits TESetupSqlForm
+
+    ''' <summary>
+    ''' コンストラクタ／非クエリSQL入力用フォームを生成する。
+    ''' </summary>
+    ''' <param name="sqlTypeNo">SQL文種別番号</param>
+    Public Sub New(ByVal sqlTypeNo As Integer)
+        MyBase.New(sqlTypeNo)
+
+        ' Assigned after MyBase.New returns, so it is in place only after the base constructor.
+        eSqlListFile = "TENonQueryList.xml"
+        ' Appends to the title already set by the base form.
+        MyBase.Text &= "非クエリ"
+    End Sub
+
+End Class
+End Namespace
