@@ -509,11 +509,11 @@ Namespace Util
 
         ' 改行コードをASCIコード\u0007に置き換える文字列の配列（奇数番目の文字列が置き換え前、偶数番目が置き換え後）
         Private Shared REPLACE_STR_SET_01 As String() = _
-            New String() {ControlChars.CrLf, ControlChars.Alert}
+            New String() {ControlChars.CrLf, ChrW(7)}
         Private Shared REPLACE_STR_SET_02 As String() = _
-            New String() {ControlChars.Lf, ControlChars.Alert}
+            New String() {ControlChars.Lf, ChrW(7)}
         Private Shared REPLACE_STR_SET_03 As String() = _
-            New String() {ControlChars.Alert, System.Environment.NewLine}
+            New String() {ChrW(7), System.Environment.NewLine}
         Private Shared REPLACE_STR_SET_04 As String() = _
             New String() {",", ControlChars.VerticalTab}
         Private Shared REPLACE_STR_SET_05 As String() = _

@@ -6,7 +6,8 @@ Namespace Com.Forms
 			MyBase.New()
 		End Sub
 
-		Public Event DragOver2 As DragOverEventHandler2
+		' A delegate field, not an event: an event's delegate cannot return the Boolean that OnDragOver reads.
+		Public DragOver2Event As DragOverEventHandler2
 		Public Event DragDrop2 As DragDropEventHandler2
 
 		Public Delegate Function DragOverEventHandler2(ByVal srcTp As System.Windows.Forms.TabPage, ByVal dstTp As System.Windows.Forms.TabPage) As Boolean
