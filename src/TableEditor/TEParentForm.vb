@@ -383,16 +383,20 @@ Public Class TEParentForm
 
         ' Any earlier merge is reverted first so items from the previously active child do not
         ' pile up. Each call then merges only the current child's strips.
-        ToolStripManager.RevertMerge(MenuStrip1)
-        ToolStripManager.RevertMerge(ToolStrip1)
+        ' Each merged strip is reverted by name, last first: Mono's RevertMerge(target) reverts only
+        ' the last merge, and throws where nothing has been merged yet.
+        For idx As Integer = eMergedStrips.Count - 1 To 0 Step -1
+            ToolStripManager.RevertMerge(If(TypeOf eMergedStrips(idx) Is MenuStrip, MenuStrip1, ToolStrip1), eMergedStrips(idx))
+        Next
+        eMergedStrips.Clear()
 
         Dim wIsVisible As Boolean = False
         Dim dIsVisible As Boolean = False
 
         If cf IsNot Nothing Then
             wIsVisible = True
-            ToolStripManager.Merge(cf.MenuStripCtrl, MenuStrip1)
-            ToolStripManager.Merge(cf.ToolStripCtrl, ToolStrip1)
+            MergeStrip(cf.MenuStripCtrl, MenuStrip1)
+            MergeStrip(cf.ToolStripCtrl, ToolStrip1)
 
             ' The selected tab's strips are merged after the child's own strips. Every tab page
             ' must be a TEQueryTabPage for the cast below.
@@ -401,8 +405,8 @@ Public Class TEParentForm
                 dIsVisible = True
 
                 Dim qtp As TEQueryTabPage = DirectCast(tp, TEQueryTabPage)
-                ToolStripManager.Merge(qtp.QtpUc.MenuStripCtrl, MenuStrip1)
-                ToolStripManager.Merge(qtp.QtpUc.ToolStripCtrl, ToolStrip1)
+                MergeStrip(qtp.QtpUc.MenuStripCtrl, MenuStrip1)
+                MergeStrip(qtp.QtpUc.ToolStripCtrl, ToolStrip1)
             End If
 
         End If
@@ -416,6 +420,17 @@ Public Class TEParentForm
         Me.eTsMi_Disp.Visible = dIsVisible
 
     End Sub 'ReMergeMenuAndToolStrip
+
+    ' The strips merged into MenuStrip1 and ToolStrip1, in order.
+    Private eMergedStrips As New List(Of ToolStrip)
+
+    Private Sub MergeStrip(ByVal source As ToolStrip, ByVal target As ToolStrip)
+        If ToolStripManager.Merge(source, target) Then eMergedStrips.Add(source)
+        ' Mono merges into a strip only once until it is reverted: its merge flag is cleared so that
+        ' the tab's strips merge in after the child's, as on .NET.
+        Dim mergedFlag As Reflection.PropertyInfo = GetType(ToolStrip).GetProperty("IsCurrentlyMerged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If mergedFlag IsNot Nothing Then mergedFlag.SetValue(target, False)
+    End Sub
 #End Region
 #Region " PopupConInfo --- カーソル位置にコンボボックス等のコントロールの内容を表示"
     Private Sub PopupConInfo(ByVal conInfo As String)

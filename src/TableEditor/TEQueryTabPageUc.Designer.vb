@@ -474,7 +474,8 @@ Partial Class TEQueryTabPageUc
         Me.DataGridView1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.DataGridView1.Location = New System.Drawing.Point(0, 47)
         Me.DataGridView1.Name = "DataGridView1"
-        Me.DataGridView1.RowTemplate.Height = 16
+        ' 21 as in DataGridView2: Mono draws no text in a cell whose row is lower than the text (16).
+        Me.DataGridView1.RowTemplate.Height = 21
         Me.DataGridView1.Size = New System.Drawing.Size(323, 210)
         Me.DataGridView1.TabIndex = 2
         '

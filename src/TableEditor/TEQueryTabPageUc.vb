@@ -119,6 +119,21 @@ Public Partial Class TEQueryTabPageUc
         End Get
         ' データ格納後にそのデータ数を TSSLD へ書き込み
         Set(ByVal value As BindingSource)
+            ' The columns are made here as .NET's AutoGenerateColumns makes them, for Mono: it makes none
+            ' for a Byte[] field (.NET an image column; a read-only one here), and makes its own again
+            ' whenever the grid's handle is created, dropping what GetTableColumnInfo set on them.
+            DataGridView1.AutoGenerateColumns = False
+            For Each dc As DataColumn In DirectCast(value.DataSource, DataTable).Columns
+                If Not DataGridView1.Columns.Contains(dc.ColumnName) Then
+                    Dim dgvc As DataGridViewColumn = If(dc.DataType Is GetType(Boolean), New DataGridViewCheckBoxColumn(), New DataGridViewTextBoxColumn())
+                    dgvc.Name = dc.ColumnName
+                    dgvc.DataPropertyName = dc.ColumnName
+                    dgvc.HeaderText = dc.ColumnName
+                    dgvc.ValueType = dc.DataType
+                    dgvc.ReadOnly = (dc.DataType Is GetType(Byte()))
+                    DataGridView1.Columns.Add(dgvc)
+                End If
+            Next
             DataGridView1.DataSource = value
             ' The BindingSource must wrap a DataTable; its row count is shown in the status label.
             Dim rowCount As Integer = DirectCast(value.DataSource, DataTable).Rows.Count
@@ -272,6 +287,8 @@ Public Partial Class TEQueryTabPageUc
         Dim dgv As TEDataGridView = DirectCast(sender, TEDataGridView)
         Dim dgvcell As DataGridViewCell = dgv.Item(e.ColumnIndex, e.RowIndex)
         Dim cellTag As Object = dgvcell.Tag
+        ' Mono raises no DataError while formatting Byte[] values, so their size is taken here.
+        If TypeOf e.Value Is Byte() Then cellTag = CLng(DirectCast(e.Value, Byte()).Length)
 
         ' The Tag holds the byte count set in DataError; a count of 1234 is drawn as "(1,234
         ' バイト)". Handled stops the default painting.
@@ -283,7 +300,9 @@ Public Partial Class TEQueryTabPageUc
                 fgc = e.CellStyle.SelectionForeColor
             End If
 
-            e.PaintBackground(e.CellBounds, True)
+            ' PaintBackground(bounds, True) as parts: Mono's PaintBackground leaves out the selection
+            ' background, and the selected cell's text was drawn white on white.
+            e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.SelectionBackground Or DataGridViewPaintParts.Border)
             e.Graphics.DrawString( _
                 msg, _
                 e.CellStyle.Font, _
