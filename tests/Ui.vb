@@ -1,0 +1,80 @@
+Imports System.Reflection
+
+' The program's forms share one message loop: the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Drives the program's modal dialogs and waits for its worker threads, as a user's clicks would.
+''' </summary>
+Friend Module Ui
+    ' The text of each message box shown, in order.
+    Friend Messages As New List(Of String)
+    ' The button that answers message boxes.
+    Friend MessageAnswer As DialogResult = DialogResult.OK
+
+    Private ReadOnly eHandlers As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private ReadOnly eSeen As New HashSet(Of Form)
+    Private WithEvents eTimer As Timer
+    Private eTimerThread As Threading.Thread
+
+    ' Runs handler on the next modal dialog of type T when it is shown.
+    Friend Sub OnDialog(Of T As Form)(ByVal handler As Action(Of T))
+        eHandlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) handler(DirectCast(f, T))))
+        Watch()
+    End Sub
+
+    ' Starts answering message boxes and dialogs; call before an action that may show one.
+    Friend Sub Watch()
+        ' A timer ticks in the message loop of the thread that made it.
+        If eTimerThread IsNot Threading.Thread.CurrentThread Then
+            eTimerThread = Threading.Thread.CurrentThread
+            eTimer = New Timer With {.Interval = 50}
+            eTimer.Start()
+        End If
+    End Sub
+
+    Private Sub eTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles eTimer.Tick
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If Not f.Visible OrElse eSeen.Contains(f) Then Continue For
+            If f.GetType().Name = "MessageBoxForm" Then
+                eSeen.Add(f)
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
+                f.DialogResult = MessageAnswer
+            Else
+                Dim idx As Integer = eHandlers.FindIndex(Function(h) h.Key Is f.GetType())
+                If idx >= 0 AndAlso f.Modal Then
+                    eSeen.Add(f)
+                    Dim handler As Action(Of Form) = eHandlers(idx).Value
+                    eHandlers.RemoveAt(idx)
+                    handler(f)
+                End If
+            End If
+        Next
+    End Sub
+
+    ' Pumps messages until cond holds: worker threads report back through Invoke.
+    Friend Sub WaitUntil(ByVal cond As Func(Of Boolean))
+        Dim limit As DateTime = DateTime.Now.AddSeconds(20)
+        Do Until cond()
+            Assert.True(DateTime.Now < limit, "timed out")
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ' Calls a private method of the program, such as an event handler.
+    Friend Function CallPrivate(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim t As Type = target.GetType()
+        Do
+            Dim m As MethodInfo = t.GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.DeclaredOnly, _
+                                              Nothing, Array.ConvertAll(args, Function(a) a.GetType()), Nothing)
+            If m IsNot Nothing Then Return m.Invoke(target, args)
+            t = t.BaseType
+        Loop
+    End Function
+
+    ' Reads a private field of the program.
+    Friend Function GetPrivate(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(target)
+    End Function
+End Module
