@@ -11,6 +11,7 @@ Public Class DatabaseTests
     Public Sub New()
         eParent.Show()
         Messages.Clear()
+        MessageAnswer = DialogResult.OK
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -18,20 +19,20 @@ Public Class DatabaseTests
         File.Delete(eDbPath)
     End Sub
 
-    ' Connect > Settings with the given connection string and the listed sample's provider.
-    Private Function Connect(ByVal conStr As String) As TEChildForm
-        Dim count As Integer = eParent.MdiChildren.Length
+    ' Connect > Settings: the handler fills the dialog (the first listed entry is selected) and presses OK.
+    Private Function Connect(ByVal fill As Action(Of TESetupConForm)) As TEChildForm
+        Dim count As Integer = eParent.MdiChildren.Length, shown As Integer = Messages.Count
         OnDialog(Of TESetupConForm)(Sub(f)
-                                        f.eTbx_ConStr.Text = conStr
+                                        fill(f)
                                         f.eBtn_Ok.PerformClick()
                                     End Sub)
         eParent.eTsMi_Con_Set.PerformClick()
-        WaitUntil(Function() eParent.MdiChildren.Length > count OrElse Messages.Count > 0)
+        WaitUntil(Function() eParent.MdiChildren.Length > count OrElse Messages.Count > shown)
         Return eParent.MdiChildren.OfType(Of TEChildForm)().LastOrDefault()
     End Function
 
     ' Operate > SQL > Query (1) or Non-query (2) with the statement, then OK.
-    Private Sub RunSql(ByVal child As TEChildForm, ByVal sqlTypeNo As Integer, ByVal sql As String)
+    Friend Shared Sub RunSql(ByVal child As TEChildForm, ByVal sqlTypeNo As Integer, ByVal sql As String)
         If sqlTypeNo = 1 Then child.eTsMi_Ope_Sql_Query.PerformClick() Else child.eTsMi_Ope_Sql_NQuery.PerformClick()
         Dim form As TESetupSqlForm = DirectCast(GetPrivate(child, If(sqlTypeNo = 1, "eSqf", "eSnqf")), TESetupSqlForm)
         form.eCmb_SqlName.Text = sql
@@ -39,30 +40,182 @@ Public Class DatabaseTests
         form.eBtn_Ok.PerformClick()
     End Sub
 
-    Private Function CreateSample() As TEChildForm
-        Dim child As TEChildForm = Connect("Data Source=" & eDbPath)
-        RunSql(child, 2, "CREATE TABLE sample (id INTEGER PRIMARY KEY, name TEXT, created DATETIME, active BOOLEAN, data BLOB)")
-        WaitUntil(Function() child.ToolStripStatusLabel1.Text = "0件処理しました")
-        RunSql(child, 2, "INSERT INTO sample VALUES (1, 'a', '2024-01-02 03:04:05', 1, X'0102'), (2, 'b', '2024-01-03 03:04:05', 0, NULL)")
-        WaitUntil(Function() child.ToolStripStatusLabel1.Text = "2件処理しました")
-        Return child
-    End Function
+    Friend Shared Sub NonQuery(ByVal child As TEChildForm, ByVal sql As String, ByVal count As Integer)
+        RunSql(child, 2, sql)
+        WaitUntil(Function() child.ToolStripStatusLabel1.Text = count & "件処理しました")
+    End Sub
 
-    Private Function Query(ByVal child As TEChildForm, ByVal sql As String) As TEQueryTabPage
+    Friend Shared Function Query(ByVal child As TEChildForm, ByVal sql As String) As TEQueryTabPage
         Dim count As Integer = child.BtnTabControl1.TabPages.Count
         RunSql(child, 1, sql)
         WaitUntil(Function() child.BtnTabControl1.TabPages.Count > count)
         Return DirectCast(child.BtnTabControl1.SelectedTab, TEQueryTabPage)
     End Function
 
+    ' A child window on a new SQLite file with the sample table of two rows.
+    Friend Function CreateSample() As TEChildForm
+        Dim child As TEChildForm = Connect(Sub(f) f.eTbx_ConStr.Text = "Data Source=" & eDbPath)
+        NonQuery(child, "CREATE TABLE sample (id INTEGER PRIMARY KEY, name TEXT, created DATETIME, active BOOLEAN, data BLOB)", 0)
+        NonQuery(child, "INSERT INTO sample VALUES (1, 'a', '2024-01-02 03:04:05', 1, X'0102'), (2, 'b', '2024-01-03 03:04:05', 0, NULL)", 2)
+        Return child
+    End Function
+
+    Private Function QueryCount(ByVal child As TEChildForm, ByVal sql As String) As Integer
+        Return Query(child, sql).QtpUc.DgvData.Count
+    End Function
+
     <Fact>
-    Public Sub ConnectRunsNonQueriesAndShowsAQueryInATab()
-        Dim child As TEChildForm = CreateSample()
+    Public Sub ListedConnectionOpensAChildNamedByIt()
+        Dim listed As String = Nothing, explanation As String = Nothing
+        Dim child As TEChildForm = Connect(Sub(f)
+                                               listed = f.eCmb_ConName.Text
+                                               explanation = f.eTbx_Provider_Expl.Text
+                                               f.eTbx_ConStr.Text = "Data Source=" & eDbPath
+                                           End Sub)
+        Assert.Equal("sample", listed)
+        Assert.Contains("Mono.Data.Sqlite", explanation)
         Assert.Equal("sample", child.Text)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub EmptyFieldsKeepTheDialogOpenAndAFailingConnectionIsReported()
+        Dim stillOpen As Boolean
+        OnDialog(Of TESetupConForm)(Sub(f)
+                                        f.eTbx_ConStr.Text = " "
+                                        f.eBtn_Ok.PerformClick()
+                                        WaitUntil(Function() Messages.Count > 0)
+                                        stillOpen = f.Visible
+                                        f.eBtn_Cancel.PerformClick()
+                                    End Sub)
+        eParent.eTsMi_Con_Set.PerformClick()
+        Assert.True(stillOpen)
+        Assert.Equal("｢接続文字列｣欄が未入力です", Messages(0))
+        Assert.Empty(eParent.MdiChildren)
+
+        Messages.Clear()
+        Connect(Sub(f)
+                    f.eBtn_ListUpd.PerformClick()
+                    f.eTbx_ConStr.Text = "Data Source=" & Path.Combine(eDbPath, "missing", "x.db")
+                End Sub)
+        Assert.StartsWith("データベースに接続できませんでした。", Messages(0))
+        Assert.Empty(eParent.MdiChildren)
+    End Sub
+
+    <Fact>
+    Public Sub NonQueriesRunAndAQueryShowsItsRowsInATab()
+        Dim child As TEChildForm = CreateSample()
         Dim tab As TEQueryTabPage = Query(child, "SELECT * FROM sample")
         Assert.Equal("SELECT * F      ", tab.Text)
         Assert.Equal("2件抽出しました", tab.QtpUc.ToolStripStatusLabel1.Text)
-        Assert.Equal(5, tab.QtpUc.DataGridView2.Rows.Count)
+        Assert.Equal(New String() {"id", "name", "created", "active", "data"}, tab.QtpUc.DataGridView1.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name).ToArray())
+        Assert.Equal("2024/01/02 03:04:05", tab.QtpUc.DataGridView1.Rows(0).Cells("created").FormattedValue)
+
+        RunSql(child, 1, "SELECT * FROM missing")
+        WaitUntil(Function() Messages.Count > 0)
+        Assert.StartsWith("データを抽出することができませんでした。", Messages(0))
+        Assert.Equal(1, child.BtnTabControl1.TabPages.Count)
+    End Sub
+
+    <Fact>
+    Public Sub TwoQuickClicksOnTheSqlNameRunTheQuery()
+        Dim child As TEChildForm = CreateSample()
+        child.eTsMi_Ope_Sql_Query.PerformClick()
+        Dim form As TESetupSqlForm = DirectCast(GetPrivate(child, "eSqf"), TESetupSqlForm)
+        form.eTbx_SqlSent.Text = "SELECT * FROM sample"
+        Dim click As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
+        CallPrivate(form, "eCmb_SqlName_MouseClick", form.eCmb_SqlName, click)
+        Assert.Empty(child.BtnTabControl1.TabPages)
+        CallPrivate(form, "eCmb_SqlName_MouseClick", form.eCmb_SqlName, click)
+        WaitUntil(Function() child.BtnTabControl1.TabPages.Count = 1)
+    End Sub
+
+    <Fact>
+    Public Sub TransactionStartsCommitsAndRollsBackWithTheMenusInStep()
+        Dim child As TEChildForm = CreateSample()
+        child.eTspCmb_Ope_Tran_Start.SelectedIndex = 1
+        child.eTspBtn_Ope_Tran_Start.PerformClick()
+        Assert.StartsWith("トランザクションを開始できませんでした。", Messages(0))
+        Assert.True(child.eTsMi_Ope_Tran_Start.Enabled)
+        Assert.False(child.eTsMi_Ope_Tran_Cmit.Enabled)
+
+        child.eTspCmb_Ope_Tran_Start.SelectedIndex = 0
+        child.eTspBtn_Ope_Tran_Start.PerformClick()
+        Assert.Equal("トランザクションを開始しました", child.ToolStripStatusLabel1.Text)
+        Assert.False(child.eTsMi_Ope_Tran_Start.Enabled)
+        Assert.True(child.eTspBtn_Ope_Tran_End_Rlbk.Enabled)
+        NonQuery(child, "DELETE FROM sample", 2)
+        child.eTsMi_Ope_Tran_Rlbk.PerformClick()
+        Assert.Equal("トランザクションをロールバックしました", child.ToolStripStatusLabel1.Text)
+        Assert.True(child.eTspCmb_Ope_Tran_Start.Enabled)
+        Assert.Equal(2, QueryCount(child, "SELECT * FROM sample"))
+
+        child.eTsMi_Ope_Tran_Start.DropDownItems(2).PerformClick()
+        Assert.Equal(2, child.eTspCmb_Ope_Tran_Start.SelectedIndex)
+        NonQuery(child, "DELETE FROM sample WHERE id = 1", 1)
+        child.eTspBtn_Ope_Tran_End_Cmit.PerformClick()
+        Assert.Equal("トランザクションをコミットしました", child.ToolStripStatusLabel1.Text)
+        Assert.Equal(1, QueryCount(child, "SELECT * FROM sample"))
+        Assert.Equal(1, Messages.Count)
+    End Sub
+
+    <Fact>
+    Public Sub EditedAndAddedRowsAreWrittenBackAndRefreshKeepsSortAndPickedColumns()
+        Dim child As TEChildForm = CreateSample()
+        Dim uc As TEQueryTabPageUc = Query(child, "SELECT * FROM sample").QtpUc
+        Dim grid As TEDataGridView = uc.DataGridView1
+        grid.CurrentCell = grid.Rows(0).Cells("name")
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = "edited"
+        grid.EndEdit()
+        DirectCast(uc.DgvData.DataSource, DataTable).Rows.Add(3, "c")
+        uc.eTspBtn_Ope_TblUd.PerformClick()
+        WaitUntil(Function() uc.ToolStripStatusLabel1.Text = "現在の表で2件更新しました")
+
+        ' Shift-click on name, then Shift+Ctrl-click on id; pick the column "created" in the list.
+        CallPrivate(uc, "DataGridView1_KeyDown", grid, New KeyEventArgs(Keys.ShiftKey Or Keys.Shift))
+        CallPrivate(uc, "DataGridView1_ColumnHeaderMouseClick", grid, New DataGridViewCellMouseEventArgs(1, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+        CallPrivate(uc, "DataGridView1_KeyDown", grid, New KeyEventArgs(Keys.ControlKey Or Keys.Control))
+        CallPrivate(uc, "DataGridView1_ColumnHeaderMouseClick", grid, New DataGridViewCellMouseEventArgs(0, -1, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)))
+        Assert.Equal("name ASC, id DESC", uc.DgvData.Sort)
+        GridTests.ClickList(uc, "created", MouseButtons.Left)
+
+        uc.eTsMi_Disp_New.PerformClick()
+        WaitUntil(Function() uc.DgvData.Count = 3)
+        Assert.Equal("name ASC, id DESC", uc.DgvData.Sort)
+        Assert.Equal(New String() {"b", "c", "edited"}, Enumerable.Range(0, 3).Select(Function(i) CStr(DirectCast(uc.DgvData(i), DataRowView)("name"))).ToArray())
+        Assert.Equal(0, grid.Columns("created").DisplayIndex)
+    End Sub
+
+    <Fact>
+    Public Sub TabCloseButtonRemovesTheTabAndTabsMoveByDragging()
+        Dim child As TEChildForm = CreateSample()
+        Dim first As TEQueryTabPage = Query(child, "SELECT id FROM sample")
+        Dim second As TEQueryTabPage = Query(child, "SELECT name FROM sample")
+        Dim tabs As Com.Forms.BtnTabControl = child.BtnTabControl1
+        CallPrivate(tabs, "DropOpe", second, first, DragDropEffects.Move)
+        Assert.Equal(New TabPage() {second, first}, tabs.TabPages.Cast(Of TabPage)().ToArray())
+        CallPrivate(child, "BtnTabControl1_TabBtnClick", 0)
+        Assert.Equal(New TabPage() {first}, tabs.TabPages.Cast(Of TabPage)().ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ConnectionInfoPopsUpAndEscapeHidesIt()
+        Dim child As TEChildForm = CreateSample()
+        child.eTspBtn_Con_Info.PerformClick()
+        Assert.True(eParent.ePnl_Popup.Visible)
+        Assert.Contains("Data Source=" & eDbPath, eParent.eRtb_Popup.Text)
+        CallPrivate(eParent, "eRtb_Popup_KeyDown", eParent.eRtb_Popup, New KeyEventArgs(Keys.Escape))
+        Assert.False(eParent.ePnl_Popup.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingAChildClosesItsConnection()
+        Dim child As TEChildForm = CreateSample()
+        Dim connection As Common.DbConnection = DirectCast(GetPrivate(child.Data, "eDbConnection"), Common.DbConnection)
+        child.eTsMi_File_Close.PerformClick()
+        Assert.Equal(ConnectionState.Closed, connection.State)
+        Assert.Empty(eParent.MdiChildren)
     End Sub
 
 End Class

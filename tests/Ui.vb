@@ -13,13 +13,18 @@ Friend Module Ui
     Friend MessageAnswer As DialogResult = DialogResult.OK
 
     Private ReadOnly eHandlers As New List(Of KeyValuePair(Of Type, Action(Of Form)))
-    Private ReadOnly eSeen As New HashSet(Of Form)
+    ' The dialogs answered, with the time they were answered.
+    Private ReadOnly eSeen As New Dictionary(Of Form, DateTime)
     Private WithEvents eTimer As Timer
     Private eTimerThread As Threading.Thread
 
     ' Runs handler on the next modal dialog of type T when it is shown.
     Friend Sub OnDialog(Of T As Form)(ByVal handler As Action(Of T))
         eHandlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) handler(DirectCast(f, T))))
+        ' The program shows some dialogs again: one answered before counts as new.
+        For Each f As Form In eSeen.Keys.OfType(Of T)().ToArray()
+            eSeen.Remove(f)
+        Next
         Watch()
     End Sub
 
@@ -34,19 +39,45 @@ Friend Module Ui
     End Sub
 
     Private Sub eTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles eTimer.Tick
+        For Each f As Form In eSeen.Keys.ToArray()
+            If Not f.Visible Then
+                ' A dialog that is hidden again may be shown again (the program keeps some).
+                eSeen.Remove(f)
+            ElseIf DateTime.Now > eSeen(f).AddSeconds(15) Then
+                ' A dialog still open long after it was answered is closed, so that the test fails
+                ' instead of hanging.
+                Messages.Add("still open " & f.GetType().Name)
+                eSeen(f) = DateTime.MaxValue.AddDays(-1)
+                f.DialogResult = DialogResult.Cancel
+            End If
+        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
-            If Not f.Visible OrElse eSeen.Contains(f) Then Continue For
+            If Not f.Visible OrElse eSeen.ContainsKey(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                eSeen.Add(f)
+                eSeen.Add(f, DateTime.Now)
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = MessageAnswer
             Else
                 Dim idx As Integer = eHandlers.FindIndex(Function(h) h.Key Is f.GetType())
                 If idx >= 0 AndAlso f.Modal Then
-                    eSeen.Add(f)
+                    eSeen.Add(f, DateTime.Now)
                     Dim handler As Action(Of Form) = eHandlers(idx).Value
                     eHandlers.RemoveAt(idx)
-                    handler(f)
+                    ' Run after this tick, so that the handler may wait for message boxes; a failing
+                    ' handler closes the dialog, so that the test fails instead of hanging.
+                    f.BeginInvoke(New Action(Sub()
+                                                 Try
+                                                     handler(f)
+                                                 Catch ex As Exception
+                                                     Messages.Add("handler failed: " & ex.Message)
+                                                     f.DialogResult = DialogResult.Cancel
+                                                 End Try
+                                             End Sub))
+                ElseIf f.Modal Then
+                    ' A dialog that no test expects is closed, so that the test fails instead of hanging.
+                    eSeen.Add(f, DateTime.Now)
+                    Messages.Add("unexpected " & f.GetType().Name)
+                    f.DialogResult = DialogResult.Cancel
                 End If
             End If
         Next

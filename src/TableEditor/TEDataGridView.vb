@@ -20,5 +20,21 @@ Namespace TableEditor
             Return bd
         End Function
 
+        ''' <summary>
+        ''' Sets a column's display position as .NET's DisplayIndex does, moving the others. Mono's
+        ''' moves no other column and then renumbers them all, ordering equal positions at random: there
+        ''' each column is moved past the end in the new order.
+        ''' </summary>
+        Friend Sub SetDisplayIndex(ByVal col As DataGridViewColumn, ByVal dispIdx As Integer)
+            Dim order As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c IsNot col).OrderBy(Function(c) c.DisplayIndex).ToList()
+            order.Insert(dispIdx, col)
+            col.DisplayIndex = dispIdx
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                For idx As Integer = 0 To order.Count - 1
+                    order(idx).DisplayIndex = order.Count + idx
+                Next
+            End If
+        End Sub
+
     End Class
 End Namespace

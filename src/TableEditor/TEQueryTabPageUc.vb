@@ -555,7 +555,7 @@ Public Partial Class TEQueryTabPageUc
                 If c = -1 Then
                     ' 選択状態にする
                     cell1.Value = dispIdx1 + 1 ' 現在の最後の選択列の ☆ 番
-                    col.DisplayIndex = dispIdx1 + 1
+                    DataGridView1.SetDisplayIndex(col, dispIdx1 + 1)
                     col.DefaultCellStyle.BackColor = TEInit.Disp1_SelColBClr
                     .Tag = dispIdx1 + 1
 
@@ -581,7 +581,7 @@ Public Partial Class TEQueryTabPageUc
                     cell1.Value = Nothing
                     ' An unpicked column goes to the last display position, and the columns after
                     ' it shift left by one.
-                    col.DisplayIndex = DataGridView1.Columns.Count - 1
+                    DataGridView1.SetDisplayIndex(col, DataGridView1.Columns.Count - 1)
                     col.DefaultCellStyle.BackColor = DataGridView1.DefaultCellStyle.BackColor
 
                     ' DataGridView2 の VisibleIndex より後ろの DataGridView1 の VisibleIndex をマイナス１
@@ -756,7 +756,7 @@ Public Partial Class TEQueryTabPageUc
         For Each ndgvr As DataGridViewRow In DataGridView2.Rows
             Dim ndgvc As DataGridViewColumn = DataGridView1.Columns(CStr(ndgvr.Cells(2).Value))
 
-            ndgvc.DisplayIndex = CInt(ndgvr.Cells(0).Value)
+            DataGridView1.SetDisplayIndex(ndgvc, CInt(ndgvr.Cells(0).Value))
             ndgvc.DefaultCellStyle.BackColor = DataGridView1.DefaultCellStyle.BackColor
             ndgvr.Cells(1).Value = Nothing
             ndgvr.DefaultCellStyle.BackColor = DataGridView2.DefaultCellStyle.BackColor
@@ -895,7 +895,7 @@ Public Partial Class TEQueryTabPageUc
             ' SortedList enumerates in ascending ☆ order, so each DisplayIndex is set after all
             ' lower ones and the columns land in ☆ order. This needs the reloaded table to keep
             ' the same column names.
-            DataGridView1.Columns(keyPair.Value).DisplayIndex = keyPair.Key
+            DataGridView1.SetDisplayIndex(DataGridView1.Columns(keyPair.Value), keyPair.Key)
         Next
     End Sub
 
