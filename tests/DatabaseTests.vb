@@ -10,8 +10,7 @@ Public Class DatabaseTests
 
     Public Sub New()
         eParent.Show()
-        Messages.Clear()
-        MessageAnswer = DialogResult.OK
+        ClearMessages()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -93,7 +92,7 @@ Public Class DatabaseTests
         Assert.Equal("｢接続文字列｣欄が未入力です", Messages(0))
         Assert.Empty(eParent.MdiChildren)
 
-        Messages.Clear()
+        ClearMessages()
         Connect(Sub(f)
                     f.eBtn_ListUpd.PerformClick()
                     f.eTbx_ConStr.Text = "Data Source=" & Path.Combine(eDbPath, "missing", "x.db")

@@ -12,8 +12,7 @@ Public Class FileTests
     Public Sub New()
         Directory.CreateDirectory(eDir)
         eParent.Show()
-        Messages.Clear()
-        MessageAnswer = DialogResult.OK
+        ClearMessages()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -139,7 +138,8 @@ Public Class FileTests
         Assert.Equal("A,B" & vbLf & "plain,1" & vbLf & """a""""b"",""c d""" & vbLf & """e,f"",""g" & vbLf & "h""" & vbLf & "あ," & vbLf,
                      File.ReadAllText(outPath, Encoding.GetEncoding(932)))
 
-        Messages.Clear()
+        ClearMessages()
+        MessageAnswer = DialogResult.Yes
         Save(uc, outPath, Encoding.UTF8, 2, False)
         Assert.Equal("plain,1" & vbCr, File.ReadAllText(outPath, Encoding.UTF8).Substring(0, 8))
     End Sub

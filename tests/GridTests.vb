@@ -10,7 +10,7 @@ Public Class GridTests
 
     Public Sub New()
         eParent.Show()
-        Messages.Clear()
+        ClearMessages()
         IO.File.WriteAllText(eCsvPath, "A,B,C,D" & vbCrLf & "1,2,3,4" & vbCrLf & "5,6,7,8" & vbCrLf)
         eUc = FileTests.OpenCsv(eParent, eCsvPath, Text.Encoding.UTF8, True).QtpUc
     End Sub

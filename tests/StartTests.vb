@@ -14,16 +14,22 @@ Public Class StartTests
         End Function
     End Class
 
+    Friend Shared Function StartApplication() As TEParentForm
+        Return DirectCast(New TestApp().Start(), TEParentForm)
+    End Function
+
     <Fact>
     Public Sub MainFormOpensWithFileConnectAndHelpMenus()
-        Dim form As TEParentForm = DirectCast(New TestApp().Start(), TEParentForm)
-        form.Show()
-        Dim menus As New List(Of String)
-        For Each item As ToolStripItem In form.MenuStrip1.Items
-            If item.Visible Then menus.Add(item.Name)
-        Next
-        Assert.Equal(New String() {"eTsMi_File", "eTsMi_Con", "eTsMi_Help"}, menus.ToArray())
-        form.Close()
+        Using New SettingsScope()
+            Dim form As TEParentForm = StartApplication()
+            form.Show()
+            Dim menus As New List(Of String)
+            For Each item As ToolStripItem In form.MenuStrip1.Items
+                If item.Visible Then menus.Add(item.Name)
+            Next
+            Assert.Equal(New String() {"eTsMi_File", "eTsMi_Con", "eTsMi_Help"}, menus.ToArray())
+            form.Close()
+        End Using
     End Sub
 
 End Class

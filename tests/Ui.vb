@@ -28,7 +28,14 @@ Friend Module Ui
         Watch()
     End Sub
 
-    ' Starts answering message boxes and dialogs; call before an action that may show one.
+    ' Forgets the messages shown and answers the next ones with OK.
+    Friend Sub ClearMessages()
+        Messages.Clear()
+        MessageAnswer = DialogResult.OK
+        Watch()
+    End Sub
+
+    ' Starts answering message boxes and dialogs on this thread.
     Friend Sub Watch()
         ' A timer ticks in the message loop of the thread that made it.
         If eTimerThread IsNot Threading.Thread.CurrentThread Then
