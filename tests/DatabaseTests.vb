@@ -18,8 +18,12 @@ Public Class DatabaseTests
         File.Delete(eDbPath)
     End Sub
 
-    ' Connect > Settings: the handler fills the dialog (the first listed entry is selected) and presses OK.
     Private Function Connect(ByVal fill As Action(Of TESetupConForm)) As TEChildForm
+        Return Connect(eParent, fill)
+    End Function
+
+    ' Connect > Settings: the handler fills the dialog (the first listed entry is selected) and presses OK.
+    Friend Shared Function Connect(ByVal eParent As TEParentForm, ByVal fill As Action(Of TESetupConForm)) As TEChildForm
         Dim count As Integer = eParent.MdiChildren.Length, shown As Integer = Messages.Count
         OnDialog(Of TESetupConForm)(Sub(f)
                                         fill(f)
@@ -51,9 +55,13 @@ Public Class DatabaseTests
         Return DirectCast(child.BtnTabControl1.SelectedTab, TEQueryTabPage)
     End Function
 
+    Private Function CreateSample() As TEChildForm
+        Return CreateSample(eParent, eDbPath)
+    End Function
+
     ' A child window on a new SQLite file with the sample table of two rows.
-    Friend Function CreateSample() As TEChildForm
-        Dim child As TEChildForm = Connect(Sub(f) f.eTbx_ConStr.Text = "Data Source=" & eDbPath)
+    Friend Shared Function CreateSample(ByVal parent As TEParentForm, ByVal dbPath As String) As TEChildForm
+        Dim child As TEChildForm = Connect(parent, Sub(f) f.eTbx_ConStr.Text = "Data Source=" & dbPath)
         NonQuery(child, "CREATE TABLE sample (id INTEGER PRIMARY KEY, name TEXT, created DATETIME, active BOOLEAN, data BLOB)", 0)
         NonQuery(child, "INSERT INTO sample VALUES (1, 'a', '2024-01-02 03:04:05', 1, X'0102'), (2, 'b', '2024-01-03 03:04:05', 0, NULL)", 2)
         Return child

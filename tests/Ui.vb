@@ -12,7 +12,7 @@ Friend Module Ui
     ' The button that answers message boxes.
     Friend MessageAnswer As DialogResult = DialogResult.OK
 
-    Private ReadOnly eHandlers As New List(Of KeyValuePair(Of Type, Action(Of Form)))
+    Private ReadOnly eHandlers As New List(Of KeyValuePair(Of String, Action(Of Form)))
     ' The dialogs answered, with the time they were answered.
     Private ReadOnly eSeen As New Dictionary(Of Form, DateTime)
     Private WithEvents eTimer As Timer
@@ -20,7 +20,7 @@ Friend Module Ui
 
     ' Runs handler on the next modal dialog of type T when it is shown.
     Friend Sub OnDialog(Of T As Form)(ByVal handler As Action(Of T))
-        eHandlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) handler(DirectCast(f, T))))
+        eHandlers.Add(New KeyValuePair(Of String, Action(Of Form))(GetType(T).Name, Sub(f) handler(DirectCast(f, T))))
         ' The program shows some dialogs again: one answered before counts as new.
         For Each f As Form In eSeen.Keys.OfType(Of T)().ToArray()
             eSeen.Remove(f)
@@ -32,6 +32,15 @@ Friend Module Ui
     Friend Sub ClearMessages()
         Messages.Clear()
         MessageAnswer = DialogResult.OK
+        Watch()
+    End Sub
+
+    ' Types the path into the next file dialog (Mono's own form) and presses Open or Save.
+    Friend Sub OnFileDialog(ByVal filePath As String)
+        eHandlers.Add(New KeyValuePair(Of String, Action(Of Form))("DialogForm", Sub(f)
+            f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = filePath
+            f.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open" OrElse b.Text = "Save").PerformClick()
+        End Sub))
         Watch()
     End Sub
 
@@ -65,7 +74,7 @@ Friend Module Ui
                 Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = MessageAnswer
             Else
-                Dim idx As Integer = eHandlers.FindIndex(Function(h) h.Key Is f.GetType())
+                Dim idx As Integer = eHandlers.FindIndex(Function(h) h.Key = f.GetType().Name)
                 If idx >= 0 AndAlso f.Modal Then
                     eSeen.Add(f, DateTime.Now)
                     Dim handler As Action(Of Form) = eHandlers(idx).Value
