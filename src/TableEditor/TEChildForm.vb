@@ -153,6 +153,13 @@ Public Class TEChildForm
         Else
             e.Cancel = True
         End If
+        ' Mono raises no MdiChildActivate when a child closes: its menus are taken back now, before
+        ' Mono empties them, and once it is gone those of the child active then are merged.
+        If Not e.Cancel Then
+            Dim parent As Form = Me.MdiParent
+            eReMergeMenuAndToolStrip(Nothing)
+            parent.BeginInvoke(New MethodInvoker(Sub() eReMergeMenuAndToolStrip(TryCast(If(parent.ActiveMdiChild Is Me, Nothing, parent.ActiveMdiChild), TEChildForm))))
+        End If
     End Sub
     Private Sub TEChildForm_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         'データベースを閉じる

@@ -180,6 +180,7 @@ Public Class TEParentForm
         eTspBtn_Win_Cas.Tag = MdiLayout.Cascade
         eTspBtn_Win_Ver.Tag = MdiLayout.TileVertical
         eTspBtn_Win_Hor.Tag = MdiLayout.TileHorizontal
+        eTsMi_Win_Arr.Tag = MdiLayout.ArrangeIcons
 
         ' Window items stay hidden until a child is active. ReMergeMenuAndToolStrip shows them.
         SetVisibleToWinTsItems(False)
@@ -384,9 +385,18 @@ Public Class TEParentForm
         ' Any earlier merge is reverted first so items from the previously active child do not
         ' pile up. Each call then merges only the current child's strips.
         ' Each merged strip is reverted by name, last first: Mono's RevertMerge(target) reverts only
-        ' the last merge, and throws where nothing has been merged yet.
+        ' the last merge, and throws where nothing has been merged yet. Mono also puts the items of a
+        ' matched menu back in the wrong place, so those are reverted menu by menu first (where they
+        ' are merged: Mono's revert of a menu with a separator that is still there throws).
         For idx As Integer = eMergedStrips.Count - 1 To 0 Step -1
-            ToolStripManager.RevertMerge(If(TypeOf eMergedStrips(idx) Is MenuStrip, MenuStrip1, ToolStrip1), eMergedStrips(idx))
+            Dim target As ToolStrip = If(TypeOf eMergedStrips(idx) Is MenuStrip, MenuStrip1, ToolStrip1)
+            For Each srcItem As ToolStripMenuItem In eMergedStrips(idx).Items.OfType(Of ToolStripMenuItem)()
+                For Each tgtItem As ToolStripMenuItem In target.Items.OfType(Of ToolStripMenuItem)().Where(Function(item) item.Text = srcItem.Text _
+                        AndAlso item.DropDownItems.Cast(Of ToolStripItem)().Any(Function(sub1) sub1.Owner Is srcItem.DropDown))
+                    ToolStripManager.RevertMerge(tgtItem.DropDown, srcItem.DropDown)
+                Next
+            Next
+            ToolStripManager.RevertMerge(target, eMergedStrips(idx))
         Next
         eMergedStrips.Clear()
 
@@ -425,11 +435,18 @@ Public Class TEParentForm
     Private eMergedStrips As New List(Of ToolStrip)
 
     Private Sub MergeStrip(ByVal source As ToolStrip, ByVal target As ToolStrip)
-        If ToolStripManager.Merge(source, target) Then eMergedStrips.Add(source)
-        ' Mono merges into a strip only once until it is reverted: its merge flag is cleared so that
-        ' the tab's strips merge in after the child's, as on .NET.
+        ' Mono merges a strip, or into a strip, only while neither carries the mark of an earlier merge,
+        ' which its own merge of the active child's main menu and its revert by menu leave: the marks
+        ' are cleared around the merge, and the strip is kept to revert even where Mono had merged it.
         Dim mergedFlag As Reflection.PropertyInfo = GetType(ToolStrip).GetProperty("IsCurrentlyMerged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        If mergedFlag IsNot Nothing Then mergedFlag.SetValue(target, False)
+        For pass As Integer = 1 To 2
+            If mergedFlag IsNot Nothing Then
+                mergedFlag.SetValue(source, False)
+                mergedFlag.SetValue(target, False)
+            End If
+            If pass = 1 Then ToolStripManager.Merge(source, target)
+        Next
+        eMergedStrips.Add(source)
     End Sub
 #End Region
 #Region " PopupConInfo --- カーソル位置にコンボボックス等のコントロールの内容を表示"
