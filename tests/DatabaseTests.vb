@@ -62,6 +62,7 @@ Public Class DatabaseTests
     ' A child window on a new SQLite file with the sample table of two rows.
     Friend Shared Function CreateSample(ByVal parent As TEParentForm, ByVal dbPath As String) As TEChildForm
         Dim child As TEChildForm = Connect(parent, Sub(f) f.eTbx_ConStr.Text = "Data Source=" & dbPath)
+        Assert.True(child IsNot Nothing, String.Join("|", Messages))
         NonQuery(child, "CREATE TABLE sample (id INTEGER PRIMARY KEY, name TEXT, created DATETIME, active BOOLEAN, data BLOB)", 0)
         NonQuery(child, "INSERT INTO sample VALUES (1, 'a', '2024-01-02 03:04:05', 1, X'0102'), (2, 'b', '2024-01-03 03:04:05', 0, NULL)", 2)
         Return child
@@ -135,6 +136,44 @@ Public Class DatabaseTests
         Assert.Empty(child.BtnTabControl1.TabPages)
         CallPrivate(form, "eCmb_SqlName_MouseClick", form.eCmb_SqlName, click)
         WaitUntil(Function() child.BtnTabControl1.TabPages.Count = 1)
+    End Sub
+
+    <Fact>
+    Public Sub EscapeStopsARunningQueryAndClearsTheStatus()
+        ' Mono.Data.Sqlite's Cancel does not interrupt a running statement: the query still ends.
+        Dim child As TEChildForm = CreateSample()
+        RunSql(child, 1, "WITH RECURSIVE c(x) AS (SELECT 1 UNION ALL SELECT x + 1 FROM c WHERE x < 3000000) SELECT count(*) FROM c")
+        WaitUntil(Function() child.ToolStripStatusLabel1.Text = "問い合わせています...")
+        Threading.Thread.Sleep(100)
+        CallPrivate(child, "BtnTabControl1_KeyDown", child.BtnTabControl1, New KeyEventArgs(Keys.Escape))
+        Assert.Equal("", child.ToolStripStatusLabel1.Text)
+        Assert.Same(Cursors.Default, child.Cursor)
+        WaitUntil(Function() child.BtnTabControl1.TabPages.Count = 1 OrElse Messages.Count > 0)
+    End Sub
+
+    <Fact>
+    Public Sub SqlDialogCopiesEditsAndReloadsItsList()
+        Dim child As TEChildForm = CreateSample()
+        Using scope As New SettingsScope()
+            File.WriteAllText("TEQueryList.xml", "<list><sql><name>one</name><sent><![CDATA[SELECT 1]]></sent></sql></list>")
+            child.eTsMi_Ope_Sql_Query.PerformClick()
+            Dim form As TESetupSqlForm = DirectCast(GetPrivate(child, "eSqf"), TESetupSqlForm)
+            Assert.Equal("SELECT 1", form.eTbx_SqlSent.Text)
+            form.eBtn_Copy.PerformClick()
+            Assert.Equal("  <sql>" & vbCrLf & "    <name>one</name>" & vbCrLf & "    <sent><![CDATA[" & vbCrLf & "SELECT 1" & vbCrLf & "    ]]></sent>" & vbCrLf & "  </sql>", Clipboard.GetText())
+
+            Dim script As String = Path.Combine(scope.Folder, "editor.sh")
+            File.WriteAllText(script, "#!/bin/sh" & vbLf & "printf %s ""$1"" > edited.txt" & vbLf)
+            Process.Start("chmod", "+x " & script).WaitForExit()
+            TEInit.File_Editor = script
+            form.eBtn_ListEdit.PerformClick()
+            WaitUntil(Function() File.Exists("edited.txt") AndAlso File.ReadAllText("edited.txt") = "TEQueryList.xml")
+
+            File.WriteAllText("TEQueryList.xml", "<list><sql><name>two</name><sent>SELECT 2</sent></sql></list>")
+            form.eBtn_ListUpd.PerformClick()
+            Assert.Equal(New Object() {"two"}, form.eCmb_SqlName.Items.Cast(Of Object)().ToArray())
+            Assert.Equal("SELECT 2", form.eTbx_SqlSent.Text)
+        End Using
     End Sub
 
     <Fact>
