@@ -70,7 +70,7 @@ Public Class BinaryTests
         eUc.eTspMi_BinaryCell_Binary_Dump.PerformClick()
         Dim dump As TEDumpForm = Application.OpenForms.OfType(Of TEDumpForm)().Single()
         Dim rtb As RichTextBox = dump.eRtb_Conts
-        WaitUntil(Function() rtb.Text.StartsWith("00000 48 65 6c 6c 6f e3 81 82 00"))
+        WaitUntil(Function() rtb.Text.StartsWith("00000 48 65 6c 6c 6f e3 81 82 00"), Function() rtb.Text.Substring(0, Math.Min(60, rtb.Text.Length)))
         Assert.Equal("300 バイト", dump.Text)
 
         dump.eTsMi_Disp_Nota_Dec.PerformClick()

@@ -100,10 +100,10 @@ Friend Module Ui
     End Sub
 
     ' Pumps messages until cond holds: worker threads report back through Invoke.
-    Friend Sub WaitUntil(ByVal cond As Func(Of Boolean))
+    Friend Sub WaitUntil(ByVal cond As Func(Of Boolean), Optional ByVal seen As Func(Of String) = Nothing)
         Dim limit As DateTime = DateTime.Now.AddSeconds(20)
         Do Until cond()
-            Assert.True(DateTime.Now < limit, "timed out")
+            Assert.True(DateTime.Now < limit, "timed out " & String.Join("|", Messages) & If(seen Is Nothing, "", ": " & seen()))
             Application.DoEvents()
             Threading.Thread.Sleep(10)
         Loop
