@@ -55,6 +55,17 @@ Public Class GridTests
     End Sub
 
     <Fact>
+    Public Sub GridRowsAndListItemsAreTallEnoughForTheirText()
+        ' Mono draws no text in a row or list item lower than the text.
+        Assert.True(eUc.DataGridView1.Rows(0).Height > eUc.DataGridView1.Font.Height + 2)
+        Dim conForm As New TESetupConForm()
+        Dim sqlForm As New TESetupQueryForm(1)
+        For Each combo As ComboBox In New ComboBox() {conForm.eCmb_ConName, conForm.eCmb_Provider, sqlForm.eCmb_SqlName}
+            Assert.True(combo.ItemHeight >= combo.Font.Height, combo.Name)
+        Next
+    End Sub
+
+    <Fact>
     Public Sub StarHeaderSortsTheListByDisplayOrder()
         ClickList(eUc, "D", MouseButtons.Left)
         CallPrivate(eUc, "DataGridView2_ColumnHeaderMouseClick", eUc.DataGridView2, New DataGridViewCellMouseEventArgs(1, -1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))

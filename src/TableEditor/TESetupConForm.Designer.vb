@@ -49,7 +49,7 @@ Partial Class TESetupConForm
         'eCmb_ConName
         '
         Me.eCmb_ConName.FormattingEnabled = True
-        Me.eCmb_ConName.ItemHeight = 12
+        ' No ItemHeight of 12: Mono draws no text in an item lower than the text; the font's height is used.
         Me.eCmb_ConName.Location = New System.Drawing.Point(93, 12)
         Me.eCmb_ConName.Name = "eCmb_ConName"
         Me.eCmb_ConName.Size = New System.Drawing.Size(355, 20)
@@ -94,7 +94,7 @@ Partial Class TESetupConForm
         'eCmb_Provider
         '
         Me.eCmb_Provider.FormattingEnabled = True
-        Me.eCmb_Provider.ItemHeight = 12
+        ' No ItemHeight of 12: Mono draws no text in an item lower than the text; the font's height is used.
         Me.eCmb_Provider.Location = New System.Drawing.Point(93, 69)
         Me.eCmb_Provider.Name = "eCmb_Provider"
         Me.eCmb_Provider.Size = New System.Drawing.Size(443, 20)

@@ -75,7 +75,7 @@ Partial Class TESetupSqlForm
     Me.eCmb_SqlName.Dock = System.Windows.Forms.DockStyle.Fill
     Me.eCmb_SqlName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.Simple
     Me.eCmb_SqlName.FormattingEnabled = True
-    Me.eCmb_SqlName.ItemHeight = 12
+    ' No ItemHeight of 12: Mono draws no text in an item lower than the text; the font's height is used.
     Me.eCmb_SqlName.Location = New System.Drawing.Point(0, 0)
     Me.eCmb_SqlName.Name = "eCmb_SqlName"
     Me.eCmb_SqlName.Size = New System.Drawing.Size(361, 120)
