@@ -438,15 +438,20 @@ Public Class TEParentForm
         ' Mono merges a strip, or into a strip, only while neither carries the mark of an earlier merge,
         ' which its own merge of the active child's main menu and its revert by menu leave: the marks
         ' are cleared around the merge, and the strip is kept to revert even where Mono had merged it.
-        Dim mergedFlag As Reflection.PropertyInfo = GetType(ToolStrip).GetProperty("IsCurrentlyMerged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-        For pass As Integer = 1 To 2
-            If mergedFlag IsNot Nothing Then
-                mergedFlag.SetValue(source, False)
-                mergedFlag.SetValue(target, False)
-            End If
-            If pass = 1 Then ToolStripManager.Merge(source, target)
-        Next
+        ClearMergeMarks(source, target)
+        ToolStripManager.Merge(source, target)
+        ClearMergeMarks(source, target)
         eMergedStrips.Add(source)
+    End Sub
+
+    ' Mono's mark of a merge (IsCurrentlyMerged, which .NET has not).
+    Private Shared ReadOnly eMergedMark As Reflection.PropertyInfo = GetType(ToolStrip).GetProperty("IsCurrentlyMerged", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    Private Shared Sub ClearMergeMarks(ByVal ParamArray strips() As ToolStrip)
+        If eMergedMark Is Nothing Then Exit Sub
+        For Each strip As ToolStrip In strips
+            eMergedMark.SetValue(strip, False)
+        Next
     End Sub
 #End Region
 #Region " PopupConInfo --- カーソル位置にコンボボックス等のコントロールの内容を表示"
