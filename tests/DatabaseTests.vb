@@ -87,6 +87,21 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
+    Public Sub AMaximizedChildOpensWithItsTitleAndTheQueryDialog()
+        TEInit.Disp0_CfMaximized = True
+        TEInit.Mov_OpenQueryForm = True
+        Try
+            Dim child As TEChildForm = Connect(Sub(f) f.eTbx_ConStr.Text = "Data Source=" & eDbPath)
+            Assert.Equal(FormWindowState.Maximized, child.WindowState)
+            Assert.Equal("sample", child.Text)
+            Assert.True(DirectCast(GetPrivate(child, "eSqf"), Form).Visible)
+        Finally
+            TEInit.Disp0_CfMaximized = False
+            TEInit.Mov_OpenQueryForm = False
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EmptyFieldsKeepTheDialogOpenAndAFailingConnectionIsReported()
         Dim stillOpen As Boolean
         OnDialog(Of TESetupConForm)(Sub(f)

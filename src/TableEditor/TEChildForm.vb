@@ -29,6 +29,9 @@ Public Class TEChildForm
     ''' <summary>コンストラクタ。</summary>
     Public Sub New(ByVal data As TEData)
         InitializeComponent()
+        ' Mono keeps the designer's index 0 on the empty tab control and throws from Show when the
+        ' child opens maximized: nothing is selected until a tab is added.
+        BtnTabControl1.SelectedIndex = -1
         eData = data
         ' コントロール初期化
         SetControls()
