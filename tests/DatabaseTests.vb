@@ -146,10 +146,10 @@ Public Class DatabaseTests
         child.eTsMi_Ope_Sql_Query.PerformClick()
         Dim form As TESetupSqlForm = DirectCast(GetPrivate(child, "eSqf"), TESetupSqlForm)
         form.eTbx_SqlSent.Text = "SELECT * FROM sample"
-        Dim click As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)
-        CallPrivate(form, "eCmb_SqlName_MouseClick", form.eCmb_SqlName, click)
+        ' A click on a listed name: Mono raises SelectionChangeCommitted, and no MouseClick.
+        CallPrivate(form.eCmb_SqlName, "OnSelectionChangeCommitted", EventArgs.Empty)
         Assert.Empty(child.BtnTabControl1.TabPages)
-        CallPrivate(form, "eCmb_SqlName_MouseClick", form.eCmb_SqlName, click)
+        CallPrivate(form.eCmb_SqlName, "OnSelectionChangeCommitted", EventArgs.Empty)
         WaitUntil(Function() child.BtnTabControl1.TabPages.Count = 1)
     End Sub
 
@@ -188,6 +188,8 @@ Public Class DatabaseTests
             form.eBtn_ListUpd.PerformClick()
             Assert.Equal(New Object() {"two"}, form.eCmb_SqlName.Items.Cast(Of Object)().ToArray())
             Assert.Equal("SELECT 2", form.eTbx_SqlSent.Text)
+            form.eBtn_Clear.PerformClick()
+            Assert.Equal("", form.eTbx_SqlSent.Text)
         End Using
     End Sub
 
@@ -266,6 +268,11 @@ Public Class DatabaseTests
         child.eTspBtn_Con_Info.PerformClick()
         Assert.True(eParent.ePnl_Popup.Visible)
         Assert.Contains("Data Source=" & eDbPath, eParent.eRtb_Popup.Text)
+        ' Every line shows in full.
+        For Each line As String In eParent.eRtb_Popup.Lines
+            Assert.True(TextRenderer.MeasureText(line, eParent.eRtb_Popup.Font).Width < eParent.eRtb_Popup.Width, line)
+        Next
+        Assert.True(eParent.eRtb_Popup.Lines.Length * eParent.eRtb_Popup.Font.Height < eParent.eRtb_Popup.Height)
         CallPrivate(eParent, "eRtb_Popup_KeyDown", eParent.eRtb_Popup, New KeyEventArgs(Keys.Escape))
         Assert.False(eParent.ePnl_Popup.Visible)
     End Sub

@@ -462,6 +462,10 @@ Public Class TEParentForm
         ' puts the panel at (197, 147).
         Dim pt As Point = Me.PointToClient(Cursor.Position)
         eRtb_Popup.Text = conInfo
+        ' Mono's RichTextBox raises no ContentsResized: the panel is fitted to the text here.
+        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            ePnl_Popup.Size = TextRenderer.MeasureText(conInfo, eRtb_Popup.Font) + New Size(8, 8)
+        End If
         ePnl_Popup.Left = pt.X - 3
         ePnl_Popup.Top = pt.Y - 3
         ePnl_Popup.Visible = True

@@ -35,6 +35,11 @@ Public MustInherit Class TESetupSqlForm
   Public Sub New(ByVal sqlTypeNo As Integer)
     Me.InitializeComponent()
     Me.eSqlTypeNo = sqlTypeNo
+    ' Mono raises no MouseClick for a click on the list of a Simple combo, but a
+    ' SelectionChangeCommitted for each one: there that counts the clicks.
+    If Type.GetType("Mono.Runtime") IsNot Nothing Then
+      AddHandler eCmb_SqlName.SelectionChangeCommitted, Sub(s, e) eCmb_SqlName_MouseClick(s, Nothing)
+    End If
   End Sub
 
 
@@ -113,11 +118,11 @@ Public MustInherit Class TESetupSqlForm
   Private Sub eBtn_Clear_Click(ByVal sender As Object, _
                                ByVal e As System.EventArgs) _
                                                  Handles eBtn_Clear.Click
-    ' SendKeys delivers the key to whichever control has focus, so focus and selection must come
-    ' first.
+    ' The selection is deleted in place: Mono's SendKeys("{DELETE}") reaches only the window that
+    ' the window manager marks active, and types "." there.
     eTbx_SqlSent.Focus()
     eTbx_SqlSent.SelectAll()
-    SendKeys.Send("{DELETE}")
+    eTbx_SqlSent.SelectedText = String.Empty
   End Sub
 
   Private Sub eBtn_Copy_Click(ByVal sender As Object, _
