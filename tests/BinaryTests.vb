@@ -99,6 +99,28 @@ Public Class BinaryTests
     End Sub
 
     <Fact>
+    Public Sub AnEmptyValueDumpsAnEmptyPageAndJapaneseTextShowsInColour()
+        SelectData(0).Value = New Byte() {}
+        eUc.eTspMi_BinaryCell_Binary_Dump.PerformClick()
+        Dim dump As TEDumpForm = Application.OpenForms.OfType(Of TEDumpForm)().Single()
+        Assert.Equal("0 バイト", dump.Text)
+        Assert.Equal(0, dump.eVsb_Page.Value)
+        dump.Close()
+
+        SelectData(0).Value = Text.Encoding.GetEncoding(932).GetBytes("日本語の表")
+        eUc.eTspMi_BinaryCell_Binary_Dump.PerformClick()
+        dump = Application.OpenForms.OfType(Of TEDumpForm)().Single()
+        dump.eTsMi_Disp_Str_SJis.PerformClick()
+        WaitUntil(Function() dump.eRtb_Conts.Text.Contains("日本語の表"))
+        dump.eTsMi_Disp_Clr.PerformClick()
+        WaitUntil(Function()
+                      dump.eRtb_Conts.Select(6, 1)
+                      Return dump.eRtb_Conts.SelectionColor.ToArgb() = TEInit.Disp3_B1Clr.ToArgb()
+                  End Function)
+        Assert.Contains("日本語の表", dump.eRtb_Conts.Text)
+    End Sub
+
+    <Fact>
     Public Sub BytesPerLineBelowOneAreRefused()
         SelectData(0).Value = New Byte(39) {}
         eUc.eTspMi_BinaryCell_Binary_Dump.PerformClick()
@@ -125,7 +147,7 @@ Public Class BinaryTests
         Dim tempFile As String = Path.Combine(Application.StartupPath, "tmpbd.wm")
         Assert.Equal(New Byte() {1, 2}, File.ReadAllBytes(tempFile))
         Dim player As TEMediaPlayerForm = Application.OpenForms.OfType(Of TEMediaPlayerForm)().Single()
-        Assert.Equal(Application.StartupPath & "\tmpbd.wm" & vbCrLf & "2 バイト", player.AxWindowsMediaPlayer1.Text)
+        Assert.Equal(tempFile & vbCrLf & "2 バイト", player.AxWindowsMediaPlayer1.Text)
         Dim states As New List(Of Integer)
         AddHandler player.AxWindowsMediaPlayer1.PlayStateChange, Sub(s, e) states.Add(e.newState)
         eUc.eTspMi_BinaryCell_Binary_Play.PerformClick()
@@ -139,7 +161,7 @@ Public Class BinaryTests
         TEInit.File_BinaryPlayer = script
         eUc.eTspMi_BinaryCell_Binary_Play.PerformClick()
         WaitUntil(Function() File.Exists(Path.Combine(eDir, "args.txt")))
-        Assert.Equal(Application.StartupPath & "\tmpbd.wm", File.ReadAllText(Path.Combine(eDir, "args.txt")).Trim())
+        Assert.Equal(tempFile, File.ReadAllText(Path.Combine(eDir, "args.txt")).Trim())
     End Sub
 
 End Class

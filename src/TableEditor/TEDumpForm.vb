@@ -49,7 +49,7 @@ Public Class TEDumpForm
         'バイナリデータをいれる
         eBinaryData = binaryData
         ' Example: 1234567 shows as "1,234,567 バイト".
-        Text = binaryData.Length.ToString("#,#") + " バイト"
+        Text = binaryData.Length.ToString("#,0") + " バイト"
 
         '表記法、文字列表示の記録
         eTsMi_Disp_Nota_Hex.Tag = "{0:x2}"
@@ -81,7 +81,8 @@ Public Class TEDumpForm
         eByteNumByPage = GetMaxByteNumByPage()
         ' Example: 1000 bytes at 256 per page gives 4 pages. Empty data gives 0 pages.
         eAllPagesNum = Math.Ceiling(eBinaryData.Length / eByteNumByPage)
-        eVsb_Page.Maximum = eAllPagesNum - 1
+        ' Its one (empty) page keeps the scrollbar at 0.
+        eVsb_Page.Maximum = Math.Max(eAllPagesNum - 1, 0)
         eLbl_Pages.Text = "/" & eAllPagesNum
     End Sub
 
@@ -348,7 +349,13 @@ Public Class TEDumpForm
         For i As Integer = 0 To TEConst.RTF_CNV_ARR_STR.GetLength(0) - 1
             convertedRtf = convertedRtf.Replace(TEConst.RTF_CNV_ARR_STR(i, 0), TEConst.RTF_CNV_ARR_STR(i, 1))
         Next
-        Return convertedRtf
+        ' Mono's RichTextBox reads raw non-ASCII characters in RTF as "?": they go as \uN? escapes,
+        ' N the signed 16-bit code.
+        Dim sb As New Text.StringBuilder
+        For Each c As Char In convertedRtf
+            If AscW(c) < 128 Then sb.Append(c) Else sb.Append("\u" & CShort(AscW(c) - If(AscW(c) > 32767, 65536, 0)) & "?")
+        Next
+        Return sb.ToString
     End Function
 
     'Shift_JISで表示している場合に呼ばれるメソッド

@@ -294,7 +294,7 @@ Public Partial Class TEQueryTabPageUc
         ' バイト)". Handled stops the default painting.
         If cellTag IsNot Nothing Then
             Dim msg As String = _
-                "(" & CLng(cellTag).ToString("#,#") & " バイト)"
+                "(" & CLng(cellTag).ToString("#,0") & " バイト)"
             Dim fgc As Color = e.CellStyle.ForeColor
             If dgvcell.Selected Then
                 fgc = e.CellStyle.SelectionForeColor
@@ -984,7 +984,7 @@ Public Partial Class TEQueryTabPageUc
 
         ' Playback always writes to tmpbd.wm in the startup folder, overwriting the previous file.
         If forPlay Then
-            filePath = Application.StartupPath + "\tmpbd.wm"
+            filePath = IO.Path.Combine(Application.StartupPath, "tmpbd.wm")
         Else
             filePath = Me.SaveFile
             If filePath Is Nothing Then Return False
@@ -1034,7 +1034,7 @@ Public Partial Class TEQueryTabPageUc
                 ' Path must be surrounded by Double Quotes
                 System.Diagnostics.Process.Start( _
                     fileBinaryPlayer, _
-                    """" + Application.StartupPath + "\tmpbd.wm""" _
+                    """" + IO.Path.Combine(Application.StartupPath, "tmpbd.wm") + """" _
                 )
             Catch ex As Exception
                 MessageBox.Show( _
