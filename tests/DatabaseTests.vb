@@ -256,7 +256,17 @@ Public Class DatabaseTests
         Dim first As TEQueryTabPage = Query(child, "SELECT id FROM sample")
         Dim second As TEQueryTabPage = Query(child, "SELECT name FROM sample")
         Dim tabs As Com.Forms.BtnTabControl = child.BtnTabControl1
-        CallPrivate(tabs, "DropOpe", second, first, DragDropEffects.Move)
+        ' The second tab dragged onto the first: during a drag Mono's KeyState is 0, and the left
+        ' button is down.
+        Dim rect As Rectangle = tabs.GetTabRect(0)
+        Dim pt As Point = tabs.PointToScreen(New Point(rect.X + 3, rect.Y + 3))
+        Dim drag As New DragEventArgs(New DataObject(second), 0, pt.X, pt.Y, DragDropEffects.Move, DragDropEffects.None)
+        Dim mouseState As Reflection.FieldInfo = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("MouseState", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        mouseState.SetValue(Nothing, MouseButtons.Left)
+        CallPrivate(tabs, "OnDragOver", drag)
+        mouseState.SetValue(Nothing, MouseButtons.None)
+        Assert.Equal(DragDropEffects.Move, drag.Effect)
+        CallPrivate(tabs, "OnDragDrop", drag)
         Assert.Equal(New TabPage() {second, first}, tabs.TabPages.Cast(Of TabPage)().ToArray())
         CallPrivate(child, "BtnTabControl1_TabBtnClick", 0)
         Assert.Equal(New TabPage() {first}, tabs.TabPages.Cast(Of TabPage)().ToArray())

@@ -25,7 +25,14 @@ Public Class GridTests
         Dim list As DataGridView = uc.DataGridView2
         Dim row As DataGridViewRow = list.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells(2).Value) = colName)
         Dim rect As Rectangle = list.GetCellDisplayRectangle(2, row.Index, False)
-        CallPrivate(uc, "DataGridView2_MouseDown", list, New MouseEventArgs(button, 1, rect.X + 3, rect.Y + 3, 0))
+        CallPrivate(list, "OnMouseDown", New MouseEventArgs(button, 1, rect.X + 3, rect.Y + 3, 0))
+    End Sub
+
+    ' A click, as Mono raises it, on a grid's cell (or header, at index -1).
+    Private Shared Sub ClickCell(ByVal grid As DataGridView, ByVal colIdx As Integer, ByVal rowIdx As Integer, ByVal button As MouseButtons)
+        Dim rect As Rectangle = grid.GetCellDisplayRectangle(colIdx, rowIdx, False)
+        If colIdx = -1 Then rect = grid.GetRowDisplayRectangle(rowIdx, False)
+        CallPrivate(grid, "OnMouseClick", New MouseEventArgs(button, 1, rect.X + 3, rect.Y + 3, 0))
     End Sub
 
     Private Function DisplayOrder() As String
@@ -38,7 +45,10 @@ Public Class GridTests
 
     <Fact>
     Public Sub PickedColumnsMoveLeftNumberedAndUnpickingRenumbers()
+        Dim repaints As Integer = 0
+        AddHandler eUc.DataGridView1.Invalidated, Sub(s, e) repaints += 1
         ClickList(eUc, "C", MouseButtons.Left)
+        Assert.True(repaints > 0)
         ClickList(eUc, "A", MouseButtons.Left)
         ClickList(eUc, "D", MouseButtons.Left)
         Assert.Equal("CADB", DisplayOrder())
@@ -68,8 +78,10 @@ Public Class GridTests
     <Fact>
     Public Sub StarHeaderSortsTheListByDisplayOrder()
         ClickList(eUc, "D", MouseButtons.Left)
-        CallPrivate(eUc, "DataGridView2_ColumnHeaderMouseClick", eUc.DataGridView2, New DataGridViewCellMouseEventArgs(1, -1, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)))
+        ClickCell(eUc.DataGridView2, 1, -1, MouseButtons.Left)
         Assert.Equal("D=0,A=,B=,C=", Stars())
+        ClickCell(eUc.DataGridView2, 1, -1, MouseButtons.Left)
+        Assert.Equal("C=,B=,A=,D=0", Stars())
     End Sub
 
     <Fact>
@@ -87,15 +99,20 @@ Public Class GridTests
         ClickList(eUc, "B", MouseButtons.Right)
         eUc.eTspMi_ColList_ColName_Copy.PerformClick()
         Assert.Equal("B", Clipboard.GetText())
-        eUc.eCms_ColHeader.Tag = 2
+        ' A right-click on a header opens its menu and sorts nothing.
+        ClickCell(eUc.DataGridView1, 2, -1, MouseButtons.Right)
+        Assert.True(eUc.eCms_ColHeader.Visible)
+        Assert.Null(eUc.DataGridView1.SortedColumn)
         eUc.eTspMi_ColHeader_ColName_Copy.PerformClick()
         Assert.Equal("C", Clipboard.GetText())
     End Sub
 
     <Fact>
     Public Sub HeaderTooltipShowsTheColumnAttributes()
-        CallPrivate(eUc, "DataGridView1_CellMouseEnter", eUc.DataGridView1, New DataGridViewCellEventArgs(1, -1))
+        Dim rect As Rectangle = eUc.DataGridView1.GetCellDisplayRectangle(1, -1, False)
+        CallPrivate(eUc.DataGridView1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, rect.X + 3, rect.Y + 3, 0))
         Assert.Equal("String", eUc.DataGridView1.Columns(1).HeaderCell.ToolTipText)
+        Assert.Equal("String", DirectCast(GetPrivate(eUc, "eColHeaderTip"), ToolTip).GetToolTip(eUc.DataGridView1))
     End Sub
 
     <Fact>
@@ -108,7 +125,8 @@ Public Class GridTests
         Assert.False(eUc.DataGridView1.Columns(0).Frozen)
         Assert.Equal(0, eUc.DataGridView1.Columns(1).DividerWidth)
 
-        eUc.eCms_RowHeader.Tag = 1
+        ClickCell(eUc.DataGridView1, -1, 1, MouseButtons.Right)
+        Assert.True(eUc.eCms_RowHeader.Visible)
         eUc.eTspMi_RowHeader_Row_Frozen.PerformClick()
         Assert.True(eUc.DataGridView1.Rows(1).Frozen)
         eUc.eTspMi_RowHeader_Row_Frozen.PerformClick()

@@ -42,7 +42,7 @@ Public Partial Class TEQueryTabPageUc
                 iret = -1
             End If
 
-            Return iret
+            Return iret * eSortOrderModifier
         End Function
     End Class
 
@@ -347,6 +347,21 @@ Public Partial Class TEQueryTabPageUc
         If e.RowIndex = -1 AndAlso e.ColumnIndex <> -1 Then
             Me.DispColAttrsByToolTip(DirectCast(sender, TEDataGridView), e.ColumnIndex)
         End If
+    End Sub
+
+    ' Mono raises no CellMouseEnter for a column header and shows no cell tooltips: the header under
+    ' the pointer gets its attributes here, and a ToolTip of the grid shows them (always, since Mono's
+    ' shows none in a window that is not the active form, as an MDI child never is).
+    Private eColHeaderTip As New ToolTip With {.ShowAlways = True}
+    Private Sub DataGridView1_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DataGridView1.MouseMove
+        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        Dim hti As DataGridView.HitTestInfo = DataGridView1.HitTest(e.X, e.Y)
+        Dim tipText As String = Nothing
+        If hti.Type = DataGridViewHitTestType.ColumnHeader Then
+            DataGridView1_CellMouseEnter(sender, New DataGridViewCellEventArgs(hti.ColumnIndex, -1))
+            tipText = DataGridView1.Columns(hti.ColumnIndex).HeaderCell.ToolTipText
+        End If
+        If eColHeaderTip.GetToolTip(DataGridView1) <> tipText Then eColHeaderTip.SetToolTip(DataGridView1, tipText)
     End Sub
 
     Private Sub DataGridView1_CellMouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseUp

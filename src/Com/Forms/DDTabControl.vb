@@ -57,7 +57,8 @@ Namespace Com.Forms
 			MyBase.OnDragOver(e)
 
 			Dim isCtrlOn As Boolean = ((e.KeyState And 8) = 8)
-			Dim isLeftBtnOn As Boolean = ((e.KeyState And 1) = 1)
+			' Mono leaves KeyState at 0 during a drag: the button is read from the mouse itself.
+			Dim isLeftBtnOn As Boolean = ((e.KeyState And 1) = 1) OrElse ((Control.MouseButtons And MouseButtons.Left) = MouseButtons.Left)
 			Dim isExpectedData As Boolean = e.Data.GetDataPresent(eAllowedTabPageType)
 
 			If (isLeftBtnOn) Then
