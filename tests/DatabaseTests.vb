@@ -231,7 +231,15 @@ Public Class DatabaseTests
         grid.BeginEdit(True)
         grid.EditingControl.Text = "edited"
         grid.EndEdit()
-        DirectCast(uc.DgvData.DataSource, DataTable).Rows.Add(3, "c")
+        ' A row typed on the new-row line as Mono raises it: a click there, a key that begins an edit,
+        ' Tab to the next cell, another edit, Enter.
+        Dim rect As Rectangle = grid.GetCellDisplayRectangle(0, grid.NewRowIndex, False)
+        CallPrivate(grid, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, rect.X + 3, rect.Y + 3, 0))
+        For Each value As String In New String() {"3", "c"}
+            grid.BeginEdit(True)
+            grid.EditingControl.Text = value
+            CallPrivate(grid, "ProcessDialogKey", If(value = "3", Keys.Tab, Keys.Enter))
+        Next
         uc.eTspBtn_Ope_TblUd.PerformClick()
         WaitUntil(Function() uc.ToolStripStatusLabel1.Text = "現在の表で2件更新しました")
 
@@ -243,8 +251,11 @@ Public Class DatabaseTests
         Assert.Equal("name ASC, id DESC", uc.DgvData.Sort)
         GridTests.ClickList(uc, "created", MouseButtons.Left)
 
+        ' The refresh binds a new result.
+        Dim before As BindingSource = uc.DgvData
         uc.eTsMi_Disp_New.PerformClick()
-        WaitUntil(Function() uc.DgvData.Count = 3)
+        WaitUntil(Function() uc.DgvData IsNot before)
+        Assert.Equal(3, uc.DgvData.Count)
         Assert.Equal("name ASC, id DESC", uc.DgvData.Sort)
         Assert.Equal(New String() {"b", "c", "edited"}, Enumerable.Range(0, 3).Select(Function(i) CStr(DirectCast(uc.DgvData(i), DataRowView)("name"))).ToArray())
         Assert.Equal(0, grid.Columns("created").DisplayIndex)

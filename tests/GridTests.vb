@@ -158,7 +158,16 @@ Public Class GridTests
         Dim grid As TEDataGridView = eUc.DataGridView1
         grid.CurrentCell = grid.Rows(1).Cells(2)
         Clipboard.SetText("x" & vbTab & "y" & vbCrLf & "z" & vbCrLf & vbCrLf & "w" & vbTab & "v" & vbTab & "dropped")
-        CallPrivate(eUc, "DataGridView1_KeyDown", grid, New KeyEventArgs(Keys.V Or Keys.Control))
+        ' Ctrl+V as Mono's grid takes the key, with Ctrl held.
+        Dim keyboard As Object = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Keyboard", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+        Dim keyStates As Byte() = DirectCast(keyboard.GetType().GetField("key_state_table", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(keyboard), Byte())
+        keyStates(Keys.ControlKey) = &H80
+        Try
+            GetType(Control).GetMethod("ProcessKeyEventArgs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, New Object() {Message.Create(grid.Handle, &H100, New IntPtr(Keys.V), IntPtr.Zero)})
+        Finally
+            keyStates(Keys.ControlKey) = 0
+        End Try
+        Assert.False(grid.IsCurrentCellInEditMode)
         Dim table As DataTable = eUc.Data.FileDataTable
         Assert.Equal(4, table.Rows.Count)
         Assert.Equal(New Object() {"5", "6", "x", "y"}, table.Rows(1).ItemArray)

@@ -62,5 +62,39 @@ Namespace TableEditor
             End If
         End Sub
 
+        ''' <summary>
+        ''' Mono begins an edit on a key pressed with Ctrl, as .NET does not, and its editor then takes the
+        ''' text of Ctrl+V before the program's paste: such an edit is not begun. On the new row, where Mono
+        ''' ends the program when the row it adds is left, a row is added to the table first and the edit
+        ''' begins on it.
+        ''' </summary>
+        Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
+            MyBase.OnCellBeginEdit(e)
+            If e.Cancel OrElse Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+            If (ModifierKeys And Keys.Control) = Keys.Control Then
+                e.Cancel = True
+            ElseIf e.RowIndex = NewRowIndex Then
+                e.Cancel = True
+                Dim table As DataTable = DirectCast(DirectCast(DataSource, BindingSource).List, DataView).Table
+                Dim row As DataRow = table.NewRow()
+                table.Rows.Add(row)
+                CurrentCell = Rows.Cast(Of DataGridViewRow)().First(Function(r) r.DataBoundItem IsNot Nothing AndAlso DirectCast(r.DataBoundItem, DataRowView).Row Is row).Cells(e.ColumnIndex)
+                BeginEdit(True)
+            End If
+        End Sub
+
+        ''' <summary>
+        ''' Mono adds a row through the binding as soon as the new row becomes current, and fails when it is
+        ''' left: there the row is added when an edit begins (OnCellBeginEdit). The binding's position,
+        ''' which cannot reach the new row, may have moved the current cell off it: it is put back.
+        ''' </summary>
+        Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+            If Type.GetType("Mono.Runtime") Is Nothing Then
+                MyBase.OnUserAddedRow(e)
+            ElseIf CurrentCell IsNot Nothing AndAlso CurrentCell.RowIndex <> e.Row.Index Then
+                CurrentCell = e.Row.Cells(CurrentCell.ColumnIndex)
+            End If
+        End Sub
+
     End Class
 End Namespace
