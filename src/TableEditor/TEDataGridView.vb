@@ -30,7 +30,7 @@ Namespace TableEditor
             Dim order As List(Of DataGridViewColumn) = Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c IsNot col).OrderBy(Function(c) c.DisplayIndex).ToList()
             order.Insert(dispIdx, col)
             col.DisplayIndex = dispIdx
-            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            If TEUtil.OnMono Then
                 For idx As Integer = 0 To order.Count - 1
                     order(idx).DisplayIndex = order.Count + idx
                 Next
@@ -45,7 +45,7 @@ Namespace TableEditor
         Protected Overrides Sub OnColumnHeaderMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
             Dim col As DataGridViewColumn = Columns(e.ColumnIndex)
             Dim mode As DataGridViewColumnSortMode = col.SortMode
-            If e.Button <> MouseButtons.Left AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then col.SortMode = DataGridViewColumnSortMode.Programmatic
+            If e.Button <> MouseButtons.Left AndAlso TEUtil.OnMono Then col.SortMode = DataGridViewColumnSortMode.Programmatic
             MyBase.OnColumnHeaderMouseClick(e)
             col.SortMode = mode
         End Sub
@@ -56,7 +56,7 @@ Namespace TableEditor
         Protected Overrides Sub OnMouseClick(ByVal e As MouseEventArgs)
             MyBase.OnMouseClick(e)
             Dim hit As HitTestInfo = HitTest(e.X, e.Y)
-            If hit.Type = DataGridViewHitTestType.RowHeader AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+            If hit.Type = DataGridViewHitTestType.RowHeader AndAlso TEUtil.OnMono Then
                 Dim rect As Rectangle = GetRowDisplayRectangle(hit.RowIndex, False)
                 OnRowHeaderMouseClick(New DataGridViewCellMouseEventArgs(-1, hit.RowIndex, e.X - rect.X, e.Y - rect.Y, e))
             End If
@@ -70,7 +70,7 @@ Namespace TableEditor
         ''' </summary>
         Protected Overrides Sub OnCellBeginEdit(ByVal e As DataGridViewCellCancelEventArgs)
             MyBase.OnCellBeginEdit(e)
-            If e.Cancel OrElse Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+            If e.Cancel OrElse Not TEUtil.OnMono Then Exit Sub
             If (ModifierKeys And Keys.Control) = Keys.Control Then
                 e.Cancel = True
             ElseIf e.RowIndex = NewRowIndex Then
@@ -89,7 +89,7 @@ Namespace TableEditor
         ''' which cannot reach the new row, may have moved the current cell off it: it is put back.
         ''' </summary>
         Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
-            If Type.GetType("Mono.Runtime") Is Nothing Then
+            If Not TEUtil.OnMono Then
                 MyBase.OnUserAddedRow(e)
             ElseIf CurrentCell IsNot Nothing AndAlso CurrentCell.RowIndex <> e.Row.Index Then
                 CurrentCell = e.Row.Cells(CurrentCell.ColumnIndex)

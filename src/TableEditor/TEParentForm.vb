@@ -463,7 +463,7 @@ Public Class TEParentForm
         Dim pt As Point = Me.PointToClient(Cursor.Position)
         eRtb_Popup.Text = conInfo
         ' Mono's RichTextBox raises no ContentsResized: the panel is fitted to the text here.
-        If Type.GetType("Mono.Runtime") IsNot Nothing Then
+        If TEUtil.OnMono Then
             ePnl_Popup.Size = TextRenderer.MeasureText(conInfo, eRtb_Popup.Font) + New Size(8, 8)
         End If
         ePnl_Popup.Left = pt.X - 3

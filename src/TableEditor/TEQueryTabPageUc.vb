@@ -354,7 +354,7 @@ Public Partial Class TEQueryTabPageUc
     ' shows none in a window that is not the active form, as an MDI child never is).
     Private eColHeaderTip As New ToolTip With {.ShowAlways = True}
     Private Sub DataGridView1_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles DataGridView1.MouseMove
-        If Type.GetType("Mono.Runtime") Is Nothing Then Exit Sub
+        If Not TEUtil.OnMono Then Exit Sub
         Dim hti As DataGridView.HitTestInfo = DataGridView1.HitTest(e.X, e.Y)
         Dim tipText As String = Nothing
         If hti.Type = DataGridViewHitTestType.ColumnHeader Then

@@ -37,7 +37,7 @@ Public MustInherit Class TESetupSqlForm
     Me.eSqlTypeNo = sqlTypeNo
     ' Mono raises no MouseClick for a click on the list of a Simple combo, but a
     ' SelectionChangeCommitted for each one: there that counts the clicks.
-    If Type.GetType("Mono.Runtime") IsNot Nothing Then
+    If TEUtil.OnMono Then
       AddHandler eCmb_SqlName.SelectionChangeCommitted, Sub(s, e) eCmb_SqlName_MouseClick(s, Nothing)
     End If
   End Sub

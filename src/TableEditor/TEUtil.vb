@@ -21,6 +21,9 @@ Namespace TableEditor
         ''' <summary>ビジー時のカーソル</summary>
         Public Shared Cursor_BgWait As Cursor = Cursors.Default
 
+        ''' <summary>True under Mono, whose Windows Forms some code works around.</summary>
+        Friend Shared ReadOnly OnMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
         ''' <summary>
         ''' -1の場合、コミットを、
         ''' -2の場合、ロールバックを、
