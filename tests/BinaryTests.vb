@@ -3,28 +3,22 @@ Imports Bradanex.TableEditor
 
 ''' <summary>J16: binary cells of a query on a table with a BLOB column.</summary>
 Public Class BinaryTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private ReadOnly eDir As String = Path.Combine(Path.GetTempPath(), "bradanex-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly eParent As New TEParentForm()
     Private ReadOnly eUc As TEQueryTabPageUc
     Private ReadOnly ePlayer As String = TEInit.File_BinaryPlayer
 
     Public Sub New()
-        Directory.CreateDirectory(eDir)
-        eParent.Show()
-        ClearMessages()
         Dim child As TEChildForm = DatabaseTests.CreateSample(eParent, Path.Combine(eDir, "b.db"))
         eUc = DatabaseTests.Query(child, "SELECT * FROM sample").QtpUc
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         TEInit.File_BinaryPlayer = ePlayer
         For Each f As Form In Application.OpenForms.OfType(Of TEDumpForm)().Cast(Of Form)().Concat(Application.OpenForms.OfType(Of TEMediaPlayerForm)()).ToArray()
             f.Close()
         Next
-        eParent.Close()
-        Directory.Delete(eDir, True)
+        MyBase.Dispose()
     End Sub
 
     ' The binary cell of a row, chosen as a right-click on it chooses it.

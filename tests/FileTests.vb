@@ -4,21 +4,7 @@ Imports Bradanex.TableEditor
 
 ''' <summary>J10 and J11: opening and saving CSV and XML files through TEFileForm.</summary>
 Public Class FileTests
-    Implements IDisposable
-
-    Private ReadOnly eDir As String = Path.Combine(Path.GetTempPath(), "bradanex-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly eParent As New TEParentForm()
-
-    Public Sub New()
-        Directory.CreateDirectory(eDir)
-        eParent.Show()
-        ClearMessages()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        eParent.Close()
-        Directory.Delete(eDir, True)
-    End Sub
+    Inherits MainWindowTest
 
     ' File > Open > CSV (or XML when enc is Nothing): a new window (openNew) or rows added to the current tab.
     Friend Shared Function OpenCsv(ByVal parent As TEParentForm, ByVal filePath As String, ByVal enc As Encoding, ByVal header As Boolean,

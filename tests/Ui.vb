@@ -3,6 +3,25 @@ Imports System.Reflection
 ' The program's forms share one message loop: the tests run one at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+''' <summary>A main window shown for each test, and a temporary folder; both go afterwards.</summary>
+Public MustInherit Class MainWindowTest
+    Implements IDisposable
+
+    Protected ReadOnly eDir As String = IO.Path.Combine(IO.Path.GetTempPath(), "bradanex-" & Guid.NewGuid().ToString("N"))
+    Protected ReadOnly eParent As New TableEditor.TEParentForm()
+
+    Protected Sub New()
+        IO.Directory.CreateDirectory(eDir)
+        eParent.Show()
+        ClearMessages()
+    End Sub
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        eParent.Close()
+        IO.Directory.Delete(eDir, True)
+    End Sub
+End Class
+
 ''' <summary>
 ''' Drives the program's modal dialogs and waits for its worker threads, as a user's clicks would.
 ''' </summary>

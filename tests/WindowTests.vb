@@ -3,21 +3,10 @@ Imports Bradanex.TableEditor
 
 ''' <summary>J17 to J19: the window menu, the version dialog and quitting.</summary>
 Public Class WindowTests
-    Implements IDisposable
-
-    Private ReadOnly eDir As String = Path.Combine(Path.GetTempPath(), "bradanex-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly eParent As New TEParentForm()
+    Inherits MainWindowTest
 
     Public Sub New()
-        Directory.CreateDirectory(eDir)
         eParent.Size = New Size(800, 600)
-        eParent.Show()
-        ClearMessages()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        eParent.Close()
-        Directory.Delete(eDir, True)
     End Sub
 
     Private Function OpenFile(ByVal name As String) As TEChildForm
