@@ -39,6 +39,15 @@ Public Class ComUtilTests
     End Sub
 
     <Fact>
+    Public Sub LargestFontIsReturnedInItsOwnStyle()
+        Dim fonts As Font() = {New Font(FontFamily.GenericSansSerif, 10), New Font(FontFamily.GenericSansSerif, 14, FontStyle.Italic), New Font(FontFamily.GenericSansSerif, 12)}
+        Dim largest As Font = ComUtil.GetMaxEmSizeFont(fonts)
+        Assert.Equal(14, largest.Size)
+        Assert.Equal(FontStyle.Italic, largest.Style)
+        Assert.Null(ComUtil.GetMaxEmSizeFont(New Font() {}))
+    End Sub
+
+    <Fact>
     Public Sub HashesAndFileNamesAndSubstrings()
         Assert.Equal("2BFA821DD4F3AF5ADFB5734457839BED7B324819", ComUtil.MakeHashPassword("pw", "salt", "SHA1"))
         Assert.True(ComUtil.CheckHashPassword("pw", "salt", "MD5", "55E70B9971D050FE8F7455EB551189CF"))

@@ -684,7 +684,7 @@ Namespace Util
                 End If
             Next
 
-            fontMax = New System.Drawing.Font(fontMax, System.Drawing.FontStyle.Bold Or System.Drawing.FontStyle.Italic Or System.Drawing.FontStyle.Underline Or System.Drawing.FontStyle.Strikeout)
+            If fontMax IsNot Nothing Then fontMax = New System.Drawing.Font(fontMax, fontMax.Style)
 
             Return fontMax
         End Function
@@ -741,7 +741,9 @@ Namespace Util
             Dim bmp As Bitmap = Nothing
             Try
                 If (fileName.ToLower.EndsWith(ICO_EXT)) Then
-                    bmp = New Icon(fileName).ToBitmap()
+                    Using ico As New Icon(fileName)
+                        bmp = ico.ToBitmap()
+                    End Using
                 Else
                     bmp = New Bitmap(fileName)
                 End If
