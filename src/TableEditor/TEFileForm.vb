@@ -17,6 +17,8 @@ Public Class TEFileForm
     Private eFileOpen As Boolean
     ''' <summary>Readしたデータ</summary>
     Private eDataBuffer() As Byte
+    ''' <summary>Readしたバイト数</summary>
+    Private eReadLen As Integer
     ''' <summary>省略メッセージ</summary>
     Private eOmissionMsg As String
     ''' <summary>呼出し元タブページ(プロパティ経由)</summary>
@@ -372,7 +374,7 @@ Public Class TEFileForm
                 ' 省略表記
                 Me.eOmissionMsg = CStr(IIf(fs.Length > 4096, vbCrLf & "...(以下略)", String.Empty))
                 ' 先頭部分を Read
-                Dim readLen As Integer = fs.Read(Me.eDataBuffer, 0, 4096)
+                Me.eReadLen = fs.Read(Me.eDataBuffer, 0, 4096)
                 '対象が使い終わったら、Closeを呼び出す
                 fs.Close()
                 '表示
@@ -403,9 +405,9 @@ Public Class TEFileForm
             If encoding Is Nothing Then
                 result = "(表示できません)"
             Else
-                ' The whole fixed buffer is decoded. A multibyte character cut at byte 4096 cannot
-                ' decode whole, and the zero bytes after a short read decode as well.
-                result = encoding.GetString(Me.eDataBuffer)
+                ' Only the bytes read are decoded. A multibyte character cut at byte 4096 cannot
+                ' decode whole.
+                result = encoding.GetString(Me.eDataBuffer, 0, Me.eReadLen)
                 ' \n -> \r\n に変換
                 result = result.Replace(vbCrLf, vbCr).Replace(vbLf, vbCr).Replace(vbCr, vbCrLf)
                 If Me.eRdo_CodePage.Checked Then
