@@ -134,6 +134,9 @@ Public Class DatabaseTests
         Assert.Equal(New String() {"id", "name", "created", "active", "data"}, tab.QtpUc.DataGridView1.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name).ToArray())
         Assert.Equal("2024/01/02 03:04:05", tab.QtpUc.DataGridView1.Rows(0).Cells("created").FormattedValue)
 
+        ' Opened again, the dialog shows the name and statement of the tab.
+        child.eTsMi_Ope_Sql_Query.PerformClick()
+        Assert.Equal("SELECT * FROM sample", DirectCast(GetPrivate(child, "eSqf"), TESetupSqlForm).eCmb_SqlName.Text)
         RunSql(child, 1, "SELECT * FROM missing")
         WaitUntil(Function() Messages.Count > 0)
         Assert.StartsWith("データを抽出することができませんでした。", Messages(0))
@@ -190,6 +193,9 @@ Public Class DatabaseTests
             Assert.Equal("SELECT 2", form.eTbx_SqlSent.Text)
             form.eBtn_Clear.PerformClick()
             Assert.Equal("", form.eTbx_SqlSent.Text)
+            File.WriteAllText("TEQueryList.xml", "<list></list>")
+            form.eBtn_ListUpd.PerformClick()
+            Assert.Empty(form.eCmb_SqlName.Items)
         End Using
     End Sub
 
@@ -275,12 +281,21 @@ Public Class DatabaseTests
         Dim mouseState As Reflection.FieldInfo = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("MouseState", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
         mouseState.SetValue(Nothing, MouseButtons.Left)
         CallPrivate(tabs, "OnDragOver", drag)
+        ' Past the last tab there is no place to drop it.
+        Dim pastTabs As Point = tabs.PointToScreen(New Point(tabs.GetTabRect(1).Right + 20, rect.Y + 3))
+        Dim dragPast As New DragEventArgs(New DataObject(second), 0, pastTabs.X, pastTabs.Y, DragDropEffects.Move, DragDropEffects.None)
+        CallPrivate(tabs, "OnDragOver", dragPast)
         mouseState.SetValue(Nothing, MouseButtons.None)
         Assert.Equal(DragDropEffects.Move, drag.Effect)
+        Assert.Equal(DragDropEffects.None, dragPast.Effect)
         CallPrivate(tabs, "OnDragDrop", drag)
         Assert.Equal(New TabPage() {second, first}, tabs.TabPages.Cast(Of TabPage)().ToArray())
         CallPrivate(child, "BtnTabControl1_TabBtnClick", 0)
         Assert.Equal(New TabPage() {first}, tabs.TabPages.Cast(Of TabPage)().ToArray())
+        Dim left As Boolean
+        AddHandler tabs.MouseLeave, Sub(s, e) left = True
+        CallPrivate(tabs, "OnMouseLeave", EventArgs.Empty)
+        Assert.True(left)
     End Sub
 
     <Fact>

@@ -184,8 +184,8 @@ Public MustInherit Class TESetupSqlForm
 
 #Region "データ処理"
   Public Sub SetSqlInfo(ByVal sqlInfo As TESqlInfo)
-    eCmb_SqlName.Text = sqlInfo.SqlName
     eCmb_SqlName.Text = String.Empty
+    eCmb_SqlName.Text = sqlInfo.SqlName
     eTbx_SqlSent.Text = sqlInfo.SqlSent
   End Sub
 
@@ -225,7 +225,7 @@ Public MustInherit Class TESetupSqlForm
         eCmb_SqlName.Items.Add(info.SqlName)
       Next
       ' This raises SelectedIndexChanged, which fills the statement box with the first entry.
-      eCmb_SqlName.SelectedIndex = 0
+      If eCmb_SqlName.Items.Count > 0 Then eCmb_SqlName.SelectedIndex = 0
     End If
   End Sub
 

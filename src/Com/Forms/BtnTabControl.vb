@@ -107,7 +107,7 @@ Public Class BtnTabControl
         Dim wX As Integer = wBnd.X
         Dim wY As Integer = wBnd.Y
         Dim wFont As Font, wFontBrush As Brush, wBackBrush As Brush
-        If diea.State = DrawItemState.Selected Then
+        If (diea.State And DrawItemState.Selected) = DrawItemState.Selected Then
             wX += eTabLabelSX
             wY += eTabLabelSY
             wFont = New Font(diea.Font, FontStyle.Bold)
@@ -130,6 +130,9 @@ Public Class BtnTabControl
         End If
         Dim wRect As Rectangle = New Rectangle(wX, wY, wBnd.Width, wBnd.Height)
         diea.Graphics.DrawString(wPage.Text, wFont, wFontBrush, wRect)
+        wFontBrush.Dispose()
+        wBackBrush.Dispose()
+        If wFont IsNot diea.Font Then wFont.Dispose()
     End Sub
 
     Protected Overrides Sub OnMouseMove(ByVal mea As System.Windows.Forms.MouseEventArgs)
@@ -170,6 +173,7 @@ Public Class BtnTabControl
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal ea As System.EventArgs)
+        MyBase.OnMouseLeave(ea)
         If eTabBtnPushedPageIdx <> -1 Then
             eTabBtnPushedPageIdx = -1
             Refresh()       ' control上のボタン状態を元に戻す

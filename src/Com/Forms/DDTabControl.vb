@@ -69,7 +69,8 @@ Namespace Com.Forms
 					Dim dstTp As TabPage = GetTabPage(pt)
 					Dim doDragOver As Boolean
 					If (DragOver2Event Is Nothing) Then
-						doDragOver = True
+						' Outside every tab there is no place to insert the tab at.
+						doDragOver = (dstTp Is Nothing = False)
 					Else
 						doDragOver = DragOver2Event.Invoke(srcTp, dstTp)
 					End If
