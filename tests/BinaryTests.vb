@@ -37,6 +37,9 @@ Public Class BinaryTests
         Assert.True(cell.Selected)
         Assert.False(eUc.eTspMi_BinaryCell_Binary_Extract.Enabled)
         eUc.eCms_BinaryCell.Close()
+        ' The main menu's Extract finds no bytes in the empty cell.
+        eUc.eTsMi_Ope_Binary_Extract.PerformClick()
+        Assert.Empty(Messages)
 
         Dim rightClick As New DataGridViewCellMouseEventArgs(cell.ColumnIndex, 1, 2, 2, New MouseEventArgs(MouseButtons.Right, 1, 2, 2, 0))
         Dim source As String = Path.Combine(eDir, "in.bin")
@@ -82,6 +85,14 @@ Public Class BinaryTests
                   End Function)
         rtb.Select(9, 1)
         Assert.Equal(TEInit.Disp3_B2Clr.ToArgb(), rtb.SelectionColor.ToArgb())
+        ' Dumps started before the last one ends, as quick clicks start them, each show the page whole.
+        Dim whole As String = rtb.Rtf
+        For i As Integer = 1 To 6
+            dump.DoDump()
+        Next
+        Dim limit As DateTime = DateTime.Now.AddSeconds(2)
+        WaitUntil(Function() DateTime.Now > limit)
+        Assert.Equal(whole, rtb.Rtf)
 
         ' PageDown shows the next page, whose first offset is one page of bytes on.
         Dim perPage As Integer = CInt(GetPrivate(dump, "eByteNumByPage"))

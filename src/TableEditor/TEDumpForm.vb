@@ -28,6 +28,11 @@ Public Class TEDumpForm
     Private eSbChrs As Text.StringBuilder
     Private eRtfFontTbl As String 'RTF フォントテーブル
     Private eRtfClrTbl As String 'RTF カラーテーブル
+    ''' <summary>
+    ''' Held by the dump that runs: dumps started meanwhile wait for it, since they share eSbChrs and
+    ''' the colour index of AppendStrToSb.
+    ''' </summary>
+    Private eDumpLock As New Object
 
 #End Region
 
@@ -158,13 +163,14 @@ Public Class TEDumpForm
 
     '別スレッドでダンプ表示を実行する
     Public Sub DoDump()
-        ' The dump runs on its own thread, and every control access goes through Invoke.
+        ' The dump runs on its own thread, one at a time, and every control access goes through Invoke.
         Dim t As New Thread(AddressOf DoDump_)
         t.Start()
     End Sub
 
     '画面に表示する
     Private Sub DoDump_()
+        SyncLock eDumpLock
         '-----この2メソッドの実行中は待機カーソル。
         Invoke(eSetCursor, Cursors.WaitCursor)
 
@@ -226,10 +232,10 @@ Public Class TEDumpForm
             End If
             dspByteNum += 1
         Next
-        ' Pads the last, partial line so its text column lines up with full lines. It counts 3
-        ' columns per byte, which is the width of "xx " in hex. Example: 16 bytes per line with 10
-        ' shown gives (16-10)*3+1 = 19 spaces.
-        AppendStrToSb(String.Empty.PadLeft((eByteNumByLine - dspByteNum) * 3 + 1), sb, 1)
+        ' Pads the last, partial line so its text column lines up with full lines. Each missing
+        ' byte takes its notation's width and a space: "xx " in hex. Example: 16 bytes per line with
+        ' 10 shown in hex gives (16-10)*3 = 18 spaces.
+        AppendStrToSb(String.Empty.PadLeft((eByteNumByLine - dspByteNum) * (If(eNota.Length < 1, 8, String.Format(eNota, 0).Length) + 1)), sb, 1)
         AppendStrToSb(eSbChrs.ToString, sb, 1)
 
         '画面に反映させる
@@ -252,6 +258,7 @@ Public Class TEDumpForm
 
         '-----この2メソッドの終了後通常モードへ。
         Invoke(eSetCursor, Cursors.Default)
+        End SyncLock
     End Sub
 
     '再表示が必要な時(文字色、文字列の散りワイの変更時)に実行する。
@@ -271,6 +278,9 @@ Public Class TEDumpForm
             Dim ret As DialogResult = setByteNumForm.ShowDialog(Me)
             If ret = DialogResult.OK Then
                 eByteNumByLine = setByteNumForm.ByteNum
+                ' Bytes per page and the page count follow the new line length; the page stays.
+                TEDumpForm_Load(Me, EventArgs.Empty)
+                eStartIdx = eByteNumByPage * eVsb_Page.Value
             End If
         Else
             'その他の項目は親を調べて処理

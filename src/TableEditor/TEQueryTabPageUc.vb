@@ -303,12 +303,14 @@ Public Partial Class TEQueryTabPageUc
             ' PaintBackground(bounds, True) as parts: Mono's PaintBackground leaves out the selection
             ' background, and the selected cell's text was drawn white on white.
             e.Paint(e.CellBounds, DataGridViewPaintParts.Background Or DataGridViewPaintParts.SelectionBackground Or DataGridViewPaintParts.Border)
+            Dim br As New SolidBrush(fgc)
             e.Graphics.DrawString( _
                 msg, _
                 e.CellStyle.Font, _
-                New SolidBrush(fgc), _
+                br, _
                 CType(e.CellBounds, RectangleF) _
             )
+            br.Dispose()
             e.Handled = True
         End If
     End Sub
@@ -933,7 +935,7 @@ Public Partial Class TEQueryTabPageUc
         End If
 
         ' 表示非表示設定
-        DataGridView2.Width = CInt(IIf(checked, 193, 0))
+        DataGridView2.Width = CInt(IIf(checked, TEInit.Disp2_Width, 0))
     End Sub
 
     ' バイナリデータ格納
@@ -1095,10 +1097,12 @@ Public Partial Class TEQueryTabPageUc
         ' Bytes are read from the bound DataRow by column name, not from the cell Value.
         Dim col As String = selCells(0).OwningColumn.Name
         Dim dgvr As DataGridViewRow = selCells(0).OwningRow
-        Dim drv As DataRowView = DirectCast(dgvr.DataBoundItem, DataRowView)
+        ' The new-row line has no DataRow, and an empty cell holds DBNull: neither has bytes.
+        Dim drv As DataRowView = TryCast(dgvr.DataBoundItem, DataRowView)
+        If drv Is Nothing Then Return Nothing
         Dim dr As DataRow = drv.Row
 
-        Return DirectCast(dr.Item(col), Byte())
+        Return TryCast(dr.Item(col), Byte())
     End Function
 
     ' ファイル保存 ＆ タブページタイトル書き換え
