@@ -366,8 +366,7 @@ Public Class TEFileForm
     ''' </summary>
     ''' <returns>成功した場合true</returns>
     Private Function ReadAndDisp(ByVal filePath As String) As Boolean
-        ' A file shorter than 4096 bytes would otherwise show the tail of the file previewed
-        ' before it.
+        ' A read that fails leaves no bytes of the file previewed before it.
         Array.Clear(Me.eDataBuffer, 0, 4096)
         Try
             Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read)
