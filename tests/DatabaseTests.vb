@@ -3,20 +3,9 @@ Imports Bradanex.TableEditor
 
 ''' <summary>J4 to J9: the database jobs on a temporary SQLite file, through the program's forms.</summary>
 Public Class DatabaseTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private ReadOnly eDbPath As String = Path.Combine(Path.GetTempPath(), "bradanex-" & Guid.NewGuid().ToString("N") & ".db")
-    Private ReadOnly eParent As New TEParentForm()
-
-    Public Sub New()
-        eParent.Show()
-        ClearMessages()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        eParent.Close()
-        File.Delete(eDbPath)
-    End Sub
+    Private ReadOnly eDbPath As String = Path.Combine(eDir, "sample.db")
 
     Private Function Connect(ByVal fill As Action(Of TESetupConForm)) As TEChildForm
         Return Connect(eParent, fill)

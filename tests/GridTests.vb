@@ -2,22 +2,14 @@ Imports Bradanex.TableEditor
 
 ''' <summary>J12 to J15: the grid of a tab, on a table read from a CSV file.</summary>
 Public Class GridTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private ReadOnly eParent As New TEParentForm()
-    Private ReadOnly eCsvPath As String = IO.Path.Combine(IO.Path.GetTempPath(), "grid-" & Guid.NewGuid().ToString("N") & ".csv")
+    Private ReadOnly eCsvPath As String = IO.Path.Combine(eDir, "grid.csv")
     Private ReadOnly eUc As TEQueryTabPageUc
 
     Public Sub New()
-        eParent.Show()
-        ClearMessages()
         IO.File.WriteAllText(eCsvPath, "A,B,C,D" & vbCrLf & "1,2,3,4" & vbCrLf & "5,6,7,8" & vbCrLf)
         eUc = FileTests.OpenCsv(eParent, eCsvPath, Text.Encoding.UTF8, True).QtpUc
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        eParent.Close()
-        IO.File.Delete(eCsvPath)
     End Sub
 
     ' A mouse button pressed on the column list's row of the named column.
