@@ -110,7 +110,7 @@ Public Class TEChildForm
             If eTpf IsNot Nothing Then
                 eTpf.StopQueryAndDisp()
             End If
-            ShowStatusSigns(3, "")
+            ShowStatusSigns(TEConst.STATUS_OPE_DONE, "")
         End If
     End Sub
     Private Sub BtnTabControl1_ControlAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles BtnTabControl1.ControlAdded
@@ -229,7 +229,7 @@ Public Class TEChildForm
     End Function
     ''' <summary>トランザクション処理。</summary>
     Private Sub DoTransaction(ByVal tsItem As System.Windows.Forms.ToolStripItem)
-        ShowStatusSigns(3, String.Empty)
+        ShowStatusSigns(TEConst.STATUS_OPE_DONE, String.Empty)
         ' The Tag encodes the operation: zero or more is an index into TEConst.SortedIsoLevels and
         ' starts a transaction, -1 commits and -2 rolls back.
         Dim tranTypeNo As Integer = CInt(tsItem.Tag)
@@ -237,7 +237,7 @@ Public Class TEChildForm
         Dim rslt As Boolean = eData.DoTransaction(tranTypeNo)
         If rslt Then
             Me.SetEnabledToTranTsmItemsAndBtns(tranTypeNo)
-            ShowStatusSigns(3, "トランザクションを" + TEUtil.GetTranTypeName(tranTypeNo) + "しました")
+            ShowStatusSigns(TEConst.STATUS_OPE_DONE, "トランザクションを" + TEUtil.GetTranTypeName(tranTypeNo) + "しました")
         End If
     End Sub
     ''' <summary>トランザクションメニュー(ツールバー)のEnabled値を設定する。</summary>
@@ -331,15 +331,15 @@ Public Class TEChildForm
     End Sub
     Private Sub ShowStatusSigns(ByVal status As Integer, ByVal msg As String)
         Dim cursr As Cursor = Nothing
-        If status = 1 Then
+        If status = TEConst.STATUS_OPE_MIDDLE Then
             cursr = Cursors.WaitCursor
-        ElseIf status = 2 Then
+        ElseIf status = TEConst.STATUS_OPE_BACKGROUND Then
             cursr = TEUtil.Cursor_BgWait
-        ElseIf status = 3 Then
+        ElseIf status = TEConst.STATUS_OPE_DONE Then
             cursr = Cursors.Default
         End If
-        ' Status 1 is a wait, 2 a background wait and 3 the default; any other value sets Cursor
-        ' to Nothing.
+        ' MIDDLE is a wait, BACKGROUND a background wait and DONE the default; any other value sets
+        ' Cursor to Nothing.
         Me.Cursor = cursr
         Me.ToolStripStatusLabel1.Text = msg
         ' This lets the cursor and label repaint before the caller's long work continues, and it

@@ -63,7 +63,7 @@ Namespace TableEditor
         '----------------------------------------------------------------------------------------
         Private Sub ConnectAndDisp_()
             Try
-                eFormP.Invoke(eShowStatusSigns, 2, "接続しています...")
+                eFormP.Invoke(eShowStatusSigns, TEConst.STATUS_OPE_BACKGROUND, "接続しています...")
 
                 Dim viData As New TEData(eDbConInfo)
 
@@ -75,7 +75,7 @@ Namespace TableEditor
 
                 ' The status is reset before the child form is shown, whether or not the
                 ' connection succeeded.
-                eFormP.Invoke(eShowStatusSigns, 3, String.Empty)
+                eFormP.Invoke(eShowStatusSigns, TEConst.STATUS_OPE_DONE, String.Empty)
 
                 If viSuccDB Then
                     ' Invoke blocks this thread until the child form has been displayed on the UI
@@ -93,14 +93,14 @@ Namespace TableEditor
         '----------------------------------------------------------------------------------------
         Private Sub readFileAndDisp_()
             Try
-                eFormP.Invoke(eShowStatusSigns, 2, "ファイルを読み込んでいます...")
+                eFormP.Invoke(eShowStatusSigns, TEConst.STATUS_OPE_BACKGROUND, "ファイルを読み込んでいます...")
 
                 Dim viData As New TEData(eFileInfo)
 
                 '読み込み、データ設定
                 Dim viSuccRtt As Boolean = viData.ReadFileToTable()
 
-                eFormP.Invoke(eShowStatusSigns, 3, String.Empty)
+                eFormP.Invoke(eShowStatusSigns, TEConst.STATUS_OPE_DONE, String.Empty)
 
                 If viSuccRtt Then
                     eFormP.Invoke(eDispChildForm, viData)

@@ -492,13 +492,13 @@ Public Class TEParentForm
 
         Dim cr As Cursor = Nothing
 
-        ' 1 is a wait cursor, 2 is a background wait cursor and 3 is the default cursor. Any other
-        ' status leaves cr as Nothing.
-        If status = 1 Then
+        ' MIDDLE is a wait cursor, BACKGROUND a background wait cursor and DONE the default cursor.
+        ' Any other status leaves cr as Nothing.
+        If status = TEConst.STATUS_OPE_MIDDLE Then
             cr = Cursors.WaitCursor
-        ElseIf status = 2 Then
+        ElseIf status = TEConst.STATUS_OPE_BACKGROUND Then
             cr = TEUtil.Cursor_BgWait
-        ElseIf status = 3 Then
+        ElseIf status = TEConst.STATUS_OPE_DONE Then
             cr = Cursors.Default
         End If
 

@@ -833,7 +833,7 @@ Public Partial Class TEQueryTabPageUc
         Dim ci As Integer = Me.SetDataToDataTable(dt1, rowIdx, 0)
 
         Me.ShowStatusSigns( _
-            3, _
+            TEConst.STATUS_OPE_DONE, _
             ci.ToString & "件追加しました" & _
             " (総数:" & (ci + rowIdx).ToString + "件)" _
         )
@@ -1400,13 +1400,13 @@ Public Partial Class TEQueryTabPageUc
     Private Sub ShowStatusSigns(ByVal status As Integer, ByVal msg As String)
         Dim cur As Cursor = Nothing
 
-        ' 1 shows a wait cursor, 2 a background-wait cursor and 3 the default one. DoEvents lets
-        ' the label repaint while the UI thread is busy.
-        If status = 1 Then
+        ' MIDDLE shows a wait cursor, BACKGROUND a background-wait cursor and DONE the default one.
+        ' DoEvents lets the label repaint while the UI thread is busy.
+        If status = TEConst.STATUS_OPE_MIDDLE Then
             cur = Cursors.WaitCursor
-        ElseIf status = 2 Then
+        ElseIf status = TEConst.STATUS_OPE_BACKGROUND Then
             cur = TEUtil.Cursor_BgWait
-        ElseIf status = 3 Then
+        ElseIf status = TEConst.STATUS_OPE_DONE Then
             cur = Cursors.Default
         End If
 
@@ -1419,7 +1419,7 @@ Public Partial Class TEQueryTabPageUc
     Private Sub TableUpdate_()
         ' Runs on a worker thread; every UI change goes through Invoke, and DoUpdate runs off the
         ' UI thread.
-        Me.Invoke(eShowStatusSigns, 2, "更新しています...")
+        Me.Invoke(eShowStatusSigns, TEConst.STATUS_OPE_BACKGROUND, "更新しています...")
 
         Dim updatedcount As Integer = eData.DoUpdate(eQueryInfo)
         Dim message As String = String.Empty
@@ -1428,7 +1428,7 @@ Public Partial Class TEQueryTabPageUc
             message = "現在の表で" + updatedcount.ToString + "件更新しました"
         End If
 
-        Me.Invoke(eShowStatusSigns, 3, message)
+        Me.Invoke(eShowStatusSigns, TEConst.STATUS_OPE_DONE, message)
     End Sub
 End Class
 End Namespace
