@@ -64,7 +64,7 @@ Public Class TEChildForm
             Me.Text = title
 
             If TEInit.Mov_OpenQueryForm Then
-                SpecifySql(1)
+                SpecifySql(TEConst.SQL_TYPE_QUERY)
             End If
         Else
             ' A missing DbConInfo marks file mode, so FileInfo must be set.
@@ -90,10 +90,10 @@ Public Class TEChildForm
         Me.DoTransaction(CType(sender, ToolStripItem))
     End Sub
     Private Sub eTsItm_Ope_Sql_Query_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles eTspBtn_Ope_Sql_Query.Click, eTsMi_Ope_Sql_Query.Click
-        Me.SpecifySql(1)
+        Me.SpecifySql(TEConst.SQL_TYPE_QUERY)
     End Sub
     Private Sub eTsMi_Ope_Sql_NQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles eTsMi_Ope_Sql_NQuery.Click
-        Me.SpecifySql(2)
+        Me.SpecifySql(TEConst.SQL_TYPE_NONQUERY)
     End Sub
     Private Sub eTspBtn_Con_Info_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles eTspBtn_Con_Info.Click
         ' DbConInfo is Nothing for a file form, which is why the button is disabled in that mode.
@@ -179,9 +179,9 @@ Public Class TEChildForm
         '[操作＞トランザクション＞開始(&S)][Start][コンボ]にサブメニューと項目追加
         Dim isoLevels As String() = MakeTsmItemsByIsoLevel()
         '[操作＞トランザクション＞コミット(&C)]と[コミットButton]にTag値セット
-        Me.eTsMi_Ope_Tran_Cmit.Tag = -1
+        Me.eTsMi_Ope_Tran_Cmit.Tag = TEConst.OPE_TRAN_CMIT
         '[操作＞トランザクション＞ロールバック(&R)]と[ロールバックButton]にTag値セット
-        Me.eTsMi_Ope_Tran_Rlbk.Tag = -2
+        Me.eTsMi_Ope_Tran_Rlbk.Tag = TEConst.OPE_TRAN_RLBK
         '[Start]コンボの最初の項目がデフォルトに選択されている状態
         Me.eTspCmb_Ope_Tran_Start.Items.AddRange(isoLevels)
         ' Setting SelectedIndex after AddRange raises SelectedIndexChanged, which gives the start
@@ -189,8 +189,8 @@ Public Class TEChildForm
         ' only by accident.
         Me.eTspCmb_Ope_Tran_Start.SelectedIndex = 0
         'トランザクション終了ボタンにTagセット
-        Me.eTspBtn_Ope_Tran_End_Cmit.Tag = -1
-        Me.eTspBtn_Ope_Tran_End_Rlbk.Tag = -2
+        Me.eTspBtn_Ope_Tran_End_Cmit.Tag = TEConst.OPE_TRAN_CMIT
+        Me.eTspBtn_Ope_Tran_End_Rlbk.Tag = TEConst.OPE_TRAN_RLBK
         'メニューバーとツールバーはMDI親画面に継承させる
         Me.MenuStrip1.Visible = False
         Me.ToolStrip1.Visible = False
@@ -263,9 +263,9 @@ Public Class TEChildForm
     Private Sub SpecifySql(ByVal sqlTypeNo As Integer)
         Dim sqlSetupForm As TESetupSqlForm = Nothing
         Dim sqlInfo As TESqlInfo = Nothing
-        ' Only 1 (query) and 2 (non-query) are handled; any other value leaves sqlSetupForm
+        ' Only a query and a non-query are handled; any other value leaves sqlSetupForm
         ' Nothing.
-        If sqlTypeNo = 1 Then
+        If sqlTypeNo = TEConst.SQL_TYPE_QUERY Then
             ' Each setup form is created once and reused; if it is already showing, a second
             ' request is ignored.
             If eSqf Is Nothing Then
@@ -279,7 +279,7 @@ Public Class TEChildForm
             If qtp IsNot Nothing Then
                 sqlSetupForm.SetSqlInfo(qtp.QtpUc.QueryInfo)
             End If
-        ElseIf sqlTypeNo = 2 Then
+        ElseIf sqlTypeNo = TEConst.SQL_TYPE_NONQUERY Then
             If eSnqf Is Nothing Then
                 eSnqf = New TESetupNonQueryForm(sqlTypeNo)
             ElseIf eSnqf.Visible Then
@@ -293,10 +293,10 @@ Public Class TEChildForm
     End Sub
     ''' <summary>SQL処理。</summary>
     Private Sub DoSqlOpe(ByVal sqlTypeNo As Integer, ByVal sqlInfo As TESqlInfo)
-        If sqlTypeNo = 1 Then
+        If sqlTypeNo = TEConst.SQL_TYPE_QUERY Then
             'クエリタブページ表示
             DispTabPage(sqlInfo)
-        ElseIf sqlTypeNo = 2 Then
+        ElseIf sqlTypeNo = TEConst.SQL_TYPE_NONQUERY Then
             '非クエリ実行
             DoNonQuery(sqlInfo)
         End If

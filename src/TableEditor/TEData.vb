@@ -119,9 +119,9 @@ Namespace TableEditor
                     eTranLevelName = isoLv.ToString + "(" + CStr(isoLv) + ")"
                     eDbTransaction = eDbConnection.BeginTransaction(isoLv)
                 Else
-                    If tranTypeNo = -1 Then
+                    If tranTypeNo = TEConst.OPE_TRAN_CMIT Then
                         eDbTransaction.Commit()
-                    ElseIf tranTypeNo = -2 Then
+                    ElseIf tranTypeNo = TEConst.OPE_TRAN_RLBK Then
                         eDbTransaction.Rollback()
                     End If
                     ' Skipped when Commit or Rollback throws, so the transaction stays set. After

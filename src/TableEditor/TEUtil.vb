@@ -32,9 +32,9 @@ Namespace TableEditor
         Public Shared Function GetTranTypeName(ByVal tranTypeNo As Integer) As String
             ' Any value other than -1 or -2, including 0, returns "開始".
             Dim msgStr As String = "開始"
-            If tranTypeNo = -1 Then
+            If tranTypeNo = TEConst.OPE_TRAN_CMIT Then
                 msgStr = "コミット"
-            ElseIf tranTypeNo = -2 Then
+            ElseIf tranTypeNo = TEConst.OPE_TRAN_RLBK Then
                 msgStr = "ロールバック"
             End If
 
