@@ -218,7 +218,7 @@ Namespace TableEditor
                     If dTbl Is Nothing Then
                         dateFormat = eQtpUc.Data.DbConInfo.DateFormat
                     Else
-                        dateFormat = "yyyy/MM/dd HH:mm:ss"
+                        dateFormat = TEConst.FRMT_LIST_DATE
                     End If
 
                     If dateFormat IsNot Nothing AndAlso dateFormat.Length > 0 Then

@@ -72,10 +72,10 @@ Public Class TEDumpForm
         '文字色のRTF制御コード用文字列(フォント、文字色テーブル)
         eRtb_Conts.ForeColor = TEInit.Disp3_FrClr
         eRtb_Conts.BackColor = TEInit.Disp3_BkClr
-        eRtfFontTbl = "{\fonttbl{\f0\fnil\fcharset128 @FNM;}}".Replace("@FNM", eRtb_Conts.Font.FontFamily.Name)
+        eRtfFontTbl = TEConst.RTF_TBL_FONT.Replace("@FNM", eRtb_Conts.Font.FontFamily.Name)
         ' Entry 0 of the table is the empty default before the first ";". So \cf1 is the
         ' foreground colour, and \cf2 and \cf3 are the two alternating character colours.
-        eRtfClrTbl = "{\colortbl ;\red@R1\green@G1\blue@B1;\red@R2\green@G2\blue@B2;\red@R3\green@G3\blue@B3;}" _
+        eRtfClrTbl = TEConst.RTF_TBL_COLOR _
         .Replace("@R1", TEInit.Disp3_FrClr.R.ToString()).Replace("@G1", TEInit.Disp3_FrClr.G.ToString()).Replace("@B1", TEInit.Disp3_FrClr.B.ToString()) _
         .Replace("@R2", TEInit.Disp3_B1Clr.R.ToString()).Replace("@G2", TEInit.Disp3_B1Clr.G.ToString()).Replace("@B2", TEInit.Disp3_B1Clr.B.ToString()) _
         .Replace("@R3", TEInit.Disp3_B2Clr.R.ToString()).Replace("@G3", TEInit.Disp3_B2Clr.G.ToString()).Replace("@B3", TEInit.Disp3_B2Clr.B.ToString())
@@ -184,10 +184,10 @@ Public Class TEDumpForm
         If eByClr Then
             ' \fs24 is in half-points, so 24 gives 12 pt, the size of the designer font. Code page
             ' 932 and fcharset128 let the Japanese text column show.
-            sb.Append("{\rtf1\ansi\ansicpg932\deff0\deflang1033\deflangfe1041")
+            sb.Append(TEConst.RTF_HEAD)
             sb.Append(eRtfFontTbl)
             sb.Append(eRtfClrTbl)
-            sb.Append("\viewkind4\uc1\pard\cf1\lang1041\f0\fs24 ")
+            sb.Append(TEConst.RTF_PRE_CONTS)
         End If
 
         eSbChrs = New Text.StringBuilder '現在のバッファを初期化
@@ -343,7 +343,7 @@ Public Class TEDumpForm
             '現在の色の設定が違う
             If clrIdx <> lastClrIdx Then
                 lastClrIdx = clrIdx
-                sb.Append("\cf")
+                sb.Append(TEConst.RTF_FR_COLOR)
                 sb.Append(clrIdx)
                 sb.Append(" "c)
             End If

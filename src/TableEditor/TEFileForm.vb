@@ -204,7 +204,7 @@ Public Class TEFileForm
         Dim successWk As Boolean = True
         If Me.eFileOpen AndAlso Me.eFileFormat = TEConst.FileFormat.CSV Then
             If Me.eDataBuffer Is Nothing Then
-                ReDim Me.eDataBuffer(4096)
+                ReDim Me.eDataBuffer(TEConst.READ_SIZE_MAX)
             End If
             successWk = ReadAndDisp(filePathWk)
         End If
@@ -259,7 +259,7 @@ Public Class TEFileForm
                 Dim dispStr As String = DecodeBytes()
                 Me.eTbx_Disp.Text = dispStr
                 ' The omission note is appended only to decoded text, not to the error text.
-                If dispStr <> "(表示できません)" Then
+                If dispStr <> TEConst.ERR_MSG_DECODE_CSV Then
                     Me.eTbx_Disp.Text &= Me.eOmissionMsg
                 End If
             End If
@@ -367,19 +367,19 @@ Public Class TEFileForm
     ''' <returns>成功した場合true</returns>
     Private Function ReadAndDisp(ByVal filePath As String) As Boolean
         ' A read that fails leaves no bytes of the file previewed before it.
-        Array.Clear(Me.eDataBuffer, 0, 4096)
+        Array.Clear(Me.eDataBuffer, 0, TEConst.READ_SIZE_MAX)
         Try
             Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read)
                 ' 省略表記
-                Me.eOmissionMsg = CStr(IIf(fs.Length > 4096, vbCrLf & "...(以下略)", String.Empty))
+                Me.eOmissionMsg = CStr(IIf(fs.Length > TEConst.READ_SIZE_MAX, vbCrLf & "...(以下略)", String.Empty))
                 ' 先頭部分を Read
-                Me.eReadLen = fs.Read(Me.eDataBuffer, 0, 4096)
+                Me.eReadLen = fs.Read(Me.eDataBuffer, 0, TEConst.READ_SIZE_MAX)
                 '対象が使い終わったら、Closeを呼び出す
                 fs.Close()
                 '表示
                 Dim dispStr As String = DecodeBytes()
                 Me.eTbx_Disp.Text = dispStr
-                If dispStr <> "(表示できません)" Then
+                If dispStr <> TEConst.ERR_MSG_DECODE_CSV Then
                     Me.eTbx_Disp.Text &= Me.eOmissionMsg
                 End If
             End Using
@@ -402,7 +402,7 @@ Public Class TEFileForm
         If initFlg = False Then
             Dim encoding As System.Text.Encoding = CType(Me.eTbx_Disp.Tag, System.Text.Encoding)
             If encoding Is Nothing Then
-                result = "(表示できません)"
+                result = TEConst.ERR_MSG_DECODE_CSV
             Else
                 ' Only the bytes read are decoded. A multibyte character cut at byte 4096 cannot
                 ' decode whole.

@@ -3,7 +3,7 @@ Public Class TEMediaPlayerForm
 
     Public Sub Play()
         ' Always the same file beside the executable.
-        AxWindowsMediaPlayer1.URL = IO.Path.Combine(Application.StartupPath, "tmpbd.wm")
+        AxWindowsMediaPlayer1.URL = IO.Path.Combine(Application.StartupPath, TEConst.FILE_TEMP_BINARY)
     End Sub
 
     Public Sub Release()

@@ -171,7 +171,7 @@ Public Class TEParentForm
 
 #Region " セットアップ "
     Private Sub SetControls()
-        Me.Text = "Casumi"
+        Me.Text = TEConst.FORM_TITLE_PARENT
 
         ' The Tags let every layout menu item and button share one handler.
         eTsMi_Win_Cas.Tag = MdiLayout.Cascade

@@ -1001,7 +1001,7 @@ Public Partial Class TEQueryTabPageUc
 
         ' Playback always writes to tmpbd.wm in the startup folder, overwriting the previous file.
         If forPlay Then
-            filePath = IO.Path.Combine(Application.StartupPath, "tmpbd.wm")
+            filePath = IO.Path.Combine(Application.StartupPath, TEConst.FILE_TEMP_BINARY)
         Else
             filePath = Me.SaveFile
             If filePath Is Nothing Then Return False
@@ -1051,7 +1051,7 @@ Public Partial Class TEQueryTabPageUc
                 ' Path must be surrounded by Double Quotes
                 System.Diagnostics.Process.Start( _
                     fileBinaryPlayer, _
-                    """" + IO.Path.Combine(Application.StartupPath, "tmpbd.wm") + """" _
+                    """" + IO.Path.Combine(Application.StartupPath, TEConst.FILE_TEMP_BINARY) + """" _
                 )
             Catch ex As Exception
                 MessageBox.Show( _

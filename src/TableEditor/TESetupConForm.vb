@@ -132,7 +132,7 @@ Public Class TESetupConForm
     ''' </summary>
     Private Sub GetConList()
         eDbConInfos = New List(Of TEDbConInfo)
-        Dim iniFile As Util.IniReader = New Util.IniReader("TEConList.txt")
+        Dim iniFile As Util.IniReader = New Util.IniReader(TEConst.FILE_CON_LIST)
 
         ' Each section name becomes a connection name. Missing keys fall back to the defaults
         ' below.
@@ -141,7 +141,7 @@ Public Class TESetupConForm
             dbCi.ConName = sec
             dbCi.ConStr = iniFile.GetValue(sec, "接続文字列", String.Empty)
             dbCi.ProviderClassName = iniFile.GetValue(sec, "データプロバイダ", String.Empty)
-            dbCi.DateFormat = iniFile.GetValue(sec, "日付型表示書式", "yyyy/MM/dd HH:mm:ss")
+            dbCi.DateFormat = iniFile.GetValue(sec, "日付型表示書式", TEConst.FRMT_LIST_DATE)
             eDbConInfos.Add(dbCi)
         Next
     End Sub
@@ -184,7 +184,7 @@ Public Class TESetupConForm
             ' This fires the selection handler, which fills the other fields.
             eCmb_ConName.SelectedIndex = 0
         Else
-            eTbx_DateFormat.Text = "yyyy/MM/dd HH:mm:ss"
+            eTbx_DateFormat.Text = TEConst.FRMT_LIST_DATE
         End If
     End Sub
 
@@ -213,7 +213,7 @@ Public Class TESetupConForm
     ''' </summary>
     Private Sub EditConListFile()
         ' The editor runs on its own, so edits show only after the reload button.
-        Process.Start(TEInit.File_Editor, "TEConList.txt")
+        Process.Start(TEInit.File_Editor, TEConst.FILE_CON_LIST)
     End Sub
 
     ''' <summary>

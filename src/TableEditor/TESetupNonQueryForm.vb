@@ -13,7 +13,7 @@ Public Class TESetupNonQueryForm
         MyBase.New(sqlTypeNo)
 
         ' Assigned after MyBase.New returns, so it is in place only after the base constructor.
-        eSqlListFile = "TENonQueryList.xml"
+        eSqlListFile = TEConst.FILE_NONQUERY_LIST
         ' Appends to the title already set by the base form.
         MyBase.Text &= "非クエリ"
     End Sub

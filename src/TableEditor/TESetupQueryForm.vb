@@ -13,7 +13,7 @@ Public Class TESetupQueryForm
         MyBase.New(sqlTypeNo)
 
         ' Assigned after MyBase.New returns, so it is in place only after the base constructor.
-        eSqlListFile = "TEQueryList.xml"
+        eSqlListFile = TEConst.FILE_QUERY_LIST
         ' Appends to the title already set by the base form.
         MyBase.Text &= "クエリ"
     End Sub

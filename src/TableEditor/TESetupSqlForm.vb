@@ -132,14 +132,7 @@ Public MustInherit Class TESetupSqlForm
     Dim sqlSent As String = eTbx_SqlSent.Text
     ' Same sql/name/sent layout that GetSqlList reads, so the snippet can be pasted into the list
     ' file.
-    Dim tempStr As String = _
-      "  <sql>" + ControlChars.CrLf + _
-      "    <name>@sqlName</name>" + ControlChars.CrLf + _
-      "    <sent><![CDATA[" + ControlChars.CrLf + _
-      "@sqlSent" + ControlChars.CrLf + _
-      "    ]]></sent>" + ControlChars.CrLf + _
-      "  </sql>"
-    Dim sqlStr As String = tempStr.Replace("@sqlName", sqlName).Replace("@sqlSent", sqlSent)
+    Dim sqlStr As String = TEConst.FILE_SQLTAG_MODEL.Replace("@sqlName", sqlName).Replace("@sqlSent", sqlSent)
     ' True keeps the text on the clipboard after the program exits.
     Clipboard.SetDataObject(sqlStr, True)
   End Sub
