@@ -54,7 +54,7 @@ Namespace TableEditor
         'ファイルを読み込み、TEChildFormを生成して返す処理
         '----------------------------------------------------------------------------------------
         Friend Sub ReadFileAndDisp()
-            Dim viThread As New System.Threading.Thread(AddressOf readFileAndDisp_)
+            Dim viThread As New System.Threading.Thread(AddressOf ReadFileAndDisp_)
             viThread.Start()
         End Sub
 
@@ -91,7 +91,7 @@ Namespace TableEditor
         '----------------------------------------------------------------------------------------
         'ファイルを読み込み、TEChildFormを生成して返す処理のスレッド処理本体
         '----------------------------------------------------------------------------------------
-        Private Sub readFileAndDisp_()
+        Private Sub ReadFileAndDisp_()
             Try
                 eFormP.Invoke(eShowStatusSigns, TEConst.STATUS_OPE_BACKGROUND, "ファイルを読み込んでいます...")
 

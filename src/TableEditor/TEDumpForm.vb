@@ -60,7 +60,7 @@ Public Class TEDumpForm
         eTsMi_Disp_Nota_Hex.Tag = "{0:x2}"
         ' Example: 7 shows as "007" here and as "07" in hex.
         eTsMi_Disp_Nota_Dec.Tag = "{0:d3}"
-        ' The empty tag selects the binary branch at 445.
+        ' The empty tag selects the binary branch of DoDump_.
         eTsMi_Disp_Nota_Bin.Tag = String.Empty '2進数表記は特殊な手順で出力
         eNota = eTsMi_Disp_Nota_Hex.Tag
         ' -1 means no text column. The others are code pages passed to Encoding.GetEncoding.
@@ -334,7 +334,7 @@ Public Class TEDumpForm
     '連続して文字や記号を追加していくメソッド
     Private Sub AppendStrToSb(ByVal str As String, ByRef sb As Text.StringBuilder, ByVal clrIdx As Integer)
         ' Keeps its value across calls and across dumps. Each dump's last append uses colour 1,
-        ' which matches the \cf1 the header at 419 sets, so the next dump stays in step.
+        ' which matches the \cf1 that the header of DoDump_ sets, so the next dump stays in step.
         Static lastClrIdx As Integer = -1 '色分けに使う色のインデックス
         Dim strToAdd As String = str
 
@@ -434,11 +434,10 @@ Public Class TEDumpForm
     Private Function AddCharByEucJp(ByVal idx As Integer) As Integer
         Dim retIdx As Integer = idx
         Dim hexCd As Byte = eBinaryData(idx)
-        ' The count used here is an EUC-JP byte count.
-        Dim placeInUtf8 = TEUtil.GetByteCountInEucCode(hexCd)
+        Dim byteCountInEuc = TEUtil.GetByteCountInEucCode(hexCd)
 
-        Dim nextBytes(placeInUtf8 - 1) As Byte
-        For i As Integer = 0 To placeInUtf8 - 1
+        Dim nextBytes(byteCountInEuc - 1) As Byte
+        For i As Integer = 0 To byteCountInEuc - 1
             Try
                 nextBytes(i) = eBinaryData(idx + i)
             Catch
@@ -446,12 +445,12 @@ Public Class TEDumpForm
             End Try
         Next
         'バックスラッシュ置換
-        If placeInUtf8 = 1 And TEUtil.IsAsciiCtrlCode(nextBytes(0)) Then nextBytes(0) = &H80
+        If byteCountInEuc = 1 And TEUtil.IsAsciiCtrlCode(nextBytes(0)) Then nextBytes(0) = &H80
 
         'Byte配列を文字配列へ
         Dim chrs As Char() = eEnc.GetChars(nextBytes)
         eSbChrs.Append(chrs)
-        retIdx += placeInUtf8
+        retIdx += byteCountInEuc
 
         Return retIdx
     End Function

@@ -169,20 +169,20 @@ Public Class TEFileForm
     '-----
     Private Sub TEFileForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' Owner must be set when the form is shown, because Load reads Owner.ActiveMdiChild.
-        Dim currChlidExists As Boolean = False
+        Dim currChildExists As Boolean = False
         ' アクティブ要素
-        Dim currChlid As Form = Me.Owner.ActiveMdiChild
-        If currChlid Is Nothing Then
+        Dim currChild As Form = Me.Owner.ActiveMdiChild
+        If currChild Is Nothing Then
             Me.eRdo_Open.Checked = True
         Else
-            Me.eCurrTabPage = CType(DirectCast(currChlid, TEChildForm).BtnTabControl1.SelectedTab, TEQueryTabPage)
+            Me.eCurrTabPage = CType(DirectCast(currChild, TEChildForm).BtnTabControl1.SelectedTab, TEQueryTabPage)
             If Me.eCurrTabPage IsNot Nothing Then
-                currChlidExists = True
+                currChildExists = True
             End If
         End If
         ' Adding to the current table is possible only when the active child has a selected tab
         ' page.
-        Me.eRdo_Add.Enabled = currChlidExists
+        Me.eRdo_Add.Enabled = currChildExists
     End Sub
 
     ''' <summary>
@@ -431,18 +431,18 @@ Public Class TEFileForm
         ' 65001 checks UTF-8, and 1252 matches no button, so the code page button is checked with
         ' "windows-1252" in the combo.
         Dim codePage As String = CStr(enc.CodePage)
-        Dim notHis As Boolean = True
+        Dim noMatch As Boolean = True
         For Each ctrlWk As Control In Me.ePnl_Code.Controls
             If TypeOf ctrlWk Is RadioButton AndAlso CStr(ctrlWk.Tag) = codePage Then
                 CType(ctrlWk, RadioButton).Checked = True
                 If ctrlWk Is Me.eRdo_CodePage Then
                     Me.eCmb_CodePage.Text = codePage
                 End If
-                notHis = False
+                noMatch = False
                 Exit For
             End If
         Next
-        If notHis Then
+        If noMatch Then
             Me.eRdo_CodePage.Checked = True
             Me.eCmb_CodePage.Text = enc.WebName
         End If

@@ -77,7 +77,7 @@ Partial Class TESetByteNumForm
         Me.eBtn_Cancel.Text = "キャンセル"
         Me.eBtn_Cancel.UseVisualStyleBackColor = True
         '
-        'CDSetByteForm
+        'TESetByteNumForm
         '
         Me.AcceptButton = Me.eBtn_Ok
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -92,7 +92,7 @@ Partial Class TESetByteNumForm
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.Name = "CDSetByteForm"
+        Me.Name = "TESetByteNumForm"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
         Me.Text = "１行のバイト数"

@@ -648,7 +648,7 @@ Namespace Util
         End Function
 
         ' 西暦を和暦表現文字列に置き換える
-        Public Shared Function GetJpEra(ByVal dt As DateTime, ByVal beams As Integer, ByVal hankaku As Boolean) As String
+        Public Shared Function GetJpEra(ByVal dt As DateTime, ByVal digits As Integer, ByVal hankaku As Boolean) As String
             ' 明治、大正、昭和、平成、令和
             Dim eraNames As String() = New String() {"明治", "大正", "昭和", "平成", "令和"}
             Dim jpCal As JapaneseCalendar = New JapaneseCalendar()
@@ -661,7 +661,7 @@ Namespace Util
                 jpYearStr = "元"
             Else
                 '数字
-                jpYearStr = String.Format("{0," & beams & "}", jpYear)
+                jpYearStr = String.Format("{0," & digits & "}", jpYear)
 
                 ' 全角文字列にする
                 If (hankaku = False) Then
