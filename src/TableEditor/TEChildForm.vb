@@ -214,7 +214,7 @@ Public Class TEChildForm
         For i As Integer = 0 To TEConst.SortedIsoLevels.Length - 1
             ' メニュー生成
             tsmItem = New ToolStripMenuItem()
-            Dim iso As String = CType(TEConst.SortedIsoLevels(i), System.Enum).ToString()
+            Dim iso As String = TEConst.SortedIsoLevels(i).ToString()
             tsmItem.Text = iso
             ' Tag i must equal the combo index of the same level, since DoTransaction passes it on
             ' and SetEnabledToTranTsmItemsAndBtns writes it back as SelectedIndex.

@@ -240,8 +240,8 @@ Namespace TableEditor
                 ' size, and ○ where attributes 2 and 3 are non-empty. A type "String" with size
                 ' "50" shows as "String(50)", and an empty size shows just "String".
                 eQtpUc.DataGridView2.Rows.Add(New Object() {vi, Nothing, viDc.ColumnName _
-                     , (viColStrs(0) & CStr(IIf(viColStrs(1).Length > 0, "(" & viColStrs(1) & ")", String.Empty))), CStr(IIf(viColStrs(2).Length > 0, "○", String.Empty)) _
-                     , CStr(IIf(viColStrs(3).Length > 0, "○", String.Empty))})
+                     , (viColStrs(0) & If(viColStrs(1).Length > 0, "(" & viColStrs(1) & ")", String.Empty)), If(viColStrs(2).Length > 0, "○", String.Empty) _
+                     , If(viColStrs(3).Length > 0, "○", String.Empty)})
             Next
 
             ' Rows are sorted by the name column, while the first column still keeps the original

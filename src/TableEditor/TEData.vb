@@ -50,9 +50,7 @@ Namespace TableEditor
             Dim ret As Boolean = True
 
             Try
-                Dim dbpFactory As DbProviderFactory
-                dbpFactory = DbProviderFactories.GetFactory(eDbConInfo.ProviderClassName)
-                eDbpFactory = dbpFactory
+                eDbpFactory = DbProviderFactories.GetFactory(eDbConInfo.ProviderClassName)
             Catch ex As Exception
                 ret = False
 
@@ -168,8 +166,7 @@ Namespace TableEditor
                 dbAdapter.Fill(tmpDt)
             Catch ex As Exception
                 ' A ConstraintException counts as success and the table is still bound and shown.
-                If TypeOf ex Is ConstraintException Then
-                Else
+                If Not TypeOf ex Is ConstraintException Then
                     ret = False
 
                     DispErrMsg(ex, "データ抽出", "データを抽出することができませんでした。", _
@@ -314,7 +311,7 @@ Namespace TableEditor
             eFileDataTable = ds.Tables(0)
         End Sub
 
-        Private Function ReadCsvFileToTable() As Boolean
+        Private Sub ReadCsvFileToTable()
             Dim tableName As String = Path.GetFileNameWithoutExtension(eFileInfo.FilePath)
             Dim dt As New DataTable(tableName)
             Using csv As New Microsoft.VisualBasic.FileIO.TextFieldParser _
@@ -332,8 +329,7 @@ Namespace TableEditor
                     If i = 0 Then
                         For j As Integer = 0 To fields.Length - 1
                             Dim cellVal As String _
-                                = CType(IIf(eFileInfo.HasHeader, _
-                                    fields(j), "Column" + CStr(j)), String)
+                                = If(eFileInfo.HasHeader, fields(j), "Column" + CStr(j))
                             ' A repeated header name throws DuplicateNameException and the whole
                             ' read fails.
                             dt.Columns.Add(cellVal)
@@ -347,7 +343,7 @@ Namespace TableEditor
                 End While
             End Using
             eFileDataTable = dt
-        End Function
+        End Sub
 
         Private Sub SaveTableToXmlFile(ByVal dt As DataTable, _
                                        ByVal fileInfo As TEFileInfo)
@@ -380,8 +376,8 @@ Namespace TableEditor
                 Dim dataStrRows As String = String.Empty
                 For i As Integer = 0 To dt.Columns.Count - 1
                     ' Byte[] columns are written as empty cells.
-                    Dim cellVal As String = CStr(IIf(dt.Columns(i).DataType.ToString = "System.Byte[]", _
-                                        String.Empty, dr.Item(i).ToString()))
+                    Dim cellVal As String = If(dt.Columns(i).DataType.ToString = "System.Byte[]", _
+                                        String.Empty, dr.Item(i).ToString())
 
                     ' A cell with a quote, space, delimiter or line break is quoted with inner
                     ' quotes doubled, e.g. a"b becomes "a""b".

@@ -49,12 +49,10 @@ Namespace TableEditor
         ''' Labels are padded to equal width so the values line up.
         ''' </summary>
         Public Overrides Function ToString() As String
-            Dim str As String = "[接続先名        ]" + eConName + _
-                                vbCrLf + "[接続文字列      ]" + eConStr + _
-                                vbCrLf + "[データプロバイダ]" + eProviderClassName + _
-                                vbCrLf + "[日付型表示書式  ]" + eDateFormat
-
-            Return str
+            Return "[接続先名        ]" + eConName + _
+                   vbCrLf + "[接続文字列      ]" + eConStr + _
+                   vbCrLf + "[データプロバイダ]" + eProviderClassName + _
+                   vbCrLf + "[日付型表示書式  ]" + eDateFormat
         End Function
     End Class
 End Namespace

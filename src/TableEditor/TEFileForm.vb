@@ -34,9 +34,9 @@ Public Class TEFileForm
         Me.eFileFormat = fileFormat
         Me.eFileOpen = fileOpen
         ' Text
-        Dim wordWk As String = CStr(IIf(fileOpen, "開く", "保存"))
+        Dim wordWk As String = If(fileOpen, "開く", "保存")
         ' For example, this gives "CSVファイルを開く" for open and "CSVで保存" for save.
-        Dim titleWk As String = CStr(IIf(fileOpen, "ファイルを" & wordWk, "で" & wordWk))
+        Dim titleWk As String = If(fileOpen, "ファイルを" & wordWk, "で" & wordWk)
         Me.Text = System.Enum.GetName(GetType(TEConst.FileFormat), fileFormat) & titleWk
         ' The designer leaves an empty String in this Tag. This line puts an Encoding there to
         ' match the Shift_JIS button that is checked by default, so the cast in FileEnc works
@@ -371,7 +371,7 @@ Public Class TEFileForm
         Try
             Using fs As New FileStream(filePath, FileMode.Open, FileAccess.Read)
                 ' 省略表記
-                Me.eOmissionMsg = CStr(IIf(fs.Length > TEConst.READ_SIZE_MAX, vbCrLf & "...(以下略)", String.Empty))
+                Me.eOmissionMsg = If(fs.Length > TEConst.READ_SIZE_MAX, vbCrLf & "...(以下略)", String.Empty)
                 ' 先頭部分を Read
                 Me.eReadLen = fs.Read(Me.eDataBuffer, 0, TEConst.READ_SIZE_MAX)
                 '対象が使い終わったら、Closeを呼び出す

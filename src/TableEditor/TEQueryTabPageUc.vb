@@ -185,14 +185,12 @@ Public Partial Class TEQueryTabPageUc
             Exit Sub
         End If
 
-        ' f is 0 only when the first selected cell holds a value and is not on the last row, which
+        ' Enabled only when the first selected cell holds a value and is not on the last row, which
         ' is the new-row placeholder. Extract, dump and play need existing bytes, while Store
         ' stays enabled.
-        Dim f As Integer = If( _
+        Dim enabled As Boolean = _
             (selCells(0).Value IsNot DBNull.Value) AndAlso _
-            (selCells(0).RowIndex <> DataGridView1.Rows.Count - 1), _
-            0, 1)
-        Dim enabled As Boolean = CBool(IIf(f, False, True))
+            (selCells(0).RowIndex <> DataGridView1.Rows.Count - 1)
         eTspMi_BinaryCell_Binary_Extract.Enabled = enabled
         eTspMi_BinaryCell_Binary_Dump.Enabled = enabled
         eTspMi_BinaryCell_Binary_Play.Enabled = enabled
@@ -308,7 +306,7 @@ Public Partial Class TEQueryTabPageUc
                 msg, _
                 e.CellStyle.Font, _
                 br, _
-                CType(e.CellBounds, RectangleF) _
+                e.CellBounds _
             )
             br.Dispose()
             e.Handled = True
@@ -652,12 +650,10 @@ Public Partial Class TEQueryTabPageUc
 
         If e.Button = MouseButtons.Left AndAlso e.ColumnIndex = 1 Then
             Dim dgv2 As DataGridView = DirectCast(sender, DataGridView)
-            Dim so As SortOrder = CType( _
-                IIf( _
-                    sSo = SortOrder.Ascending, _
-                    SortOrder.Descending, _
-                    SortOrder.Ascending _
-                ), SortOrder _
+            Dim so As SortOrder = If( _
+                sSo = SortOrder.Ascending, _
+                SortOrder.Descending, _
+                SortOrder.Ascending _
             )
             sSo = so
 
@@ -779,7 +775,7 @@ Public Partial Class TEQueryTabPageUc
             ndgvr.DefaultCellStyle.BackColor = DataGridView2.DefaultCellStyle.BackColor
         Next
         ' -1 means no column is picked; MouseDown reads this back with CInt.
-        DataGridView2.Columns(1).Tag = DirectCast(-1, Object)
+        DataGridView2.Columns(1).Tag = -1
         DataGridView2.ClearSelection()
     End Sub
 
@@ -854,7 +850,7 @@ Public Partial Class TEQueryTabPageUc
         DataGridView2.Width = TEInit.Disp2_Width
         DataGridView2.DefaultCellStyle.BackColor = TEInit.Disp2_CellBClr
         ' The ☆ column Tag starts at -1 because no column is picked yet.
-        DataGridView2.Columns(1).Tag = DirectCast(-1, Object)
+        DataGridView2.Columns(1).Tag = -1
     End Sub
 
     ' 列属性を列見出しのツールチップに表示
@@ -935,7 +931,7 @@ Public Partial Class TEQueryTabPageUc
         End If
 
         ' 表示非表示設定
-        DataGridView2.Width = CInt(IIf(checked, TEInit.Disp2_Width, 0))
+        DataGridView2.Width = If(checked, TEInit.Disp2_Width, 0)
     End Sub
 
     ' バイナリデータ格納
@@ -1220,8 +1216,7 @@ Public Partial Class TEQueryTabPageUc
 
         ' Fields are mapped by display order, starting from the first selected cell's display
         ' position, so reordered columns receive the fields as seen on screen.
-        Dim insertedRNum As Integer = _
-            Me.SetDataToDataTable(pasteData, selCells(0).RowIndex, selCells(0).OwningColumn.DisplayIndex)
+        Me.SetDataToDataTable(pasteData, selCells(0).RowIndex, selCells(0).OwningColumn.DisplayIndex)
     End Sub
 
     ' saving the file , selected by the SaveFileDialog

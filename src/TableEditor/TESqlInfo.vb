@@ -64,12 +64,10 @@ Public Class TESqlInfo
       dtSourceString = eDtSource.ToString
     End If
 
-    Dim ret As String _
-      = CStr("[SQL名]" + eSqlName + vbCrLf + _
-             "[SQL文]" + eSqlSent + vbCrLf + _
-             "[データアダプタ]" + dbAdapterString + _
-             "[データソース]" + dtSourceString)
-    Return ret
+    Return "[SQL名]" + eSqlName + vbCrLf + _
+           "[SQL文]" + eSqlSent + vbCrLf + _
+           "[データアダプタ]" + dbAdapterString + _
+           "[データソース]" + dtSourceString
   End Function
 
 End Class

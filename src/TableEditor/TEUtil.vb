@@ -152,7 +152,7 @@ Namespace TableEditor
                     ' The offset of 6 skips " FROM ". For example, "SELECT * FROM Emp WHERE x=1"
                     ' gives "Emp".
                     Dim nm As String = sqlTargetStr.Substring(startPos + 6).TrimStart
-                    Dim endPos As Integer = nm.IndexOf(CChar(" "))
+                    Dim endPos As Integer = nm.IndexOf(" "c)
                     sqlTblName = nm.Substring(0, endPos)
                 End If
             Catch
