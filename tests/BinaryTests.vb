@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Bradanex.TableEditor
 
-''' <summary>J16: binary cells of a query on a table with a BLOB column.</summary>
+''' <summary>Binary cells of a query on a table with a BLOB column.</summary>
 Public Class BinaryTests
     Inherits MainWindowTest
 

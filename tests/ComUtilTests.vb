@@ -1,7 +1,7 @@
 Imports System.Text
 Imports Bradanex.Util
 
-''' <summary>J20: ComUtil's public functions, with results worked out by hand.</summary>
+''' <summary>ComUtil's public functions, with results worked out by hand.</summary>
 Public Class ComUtilTests
 
     <Fact>

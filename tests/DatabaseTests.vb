@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Bradanex.TableEditor
 
-''' <summary>J4 to J9: the database jobs on a temporary SQLite file, through the program's forms.</summary>
+''' <summary>The database jobs on a temporary SQLite file, through the program's forms.</summary>
 Public Class DatabaseTests
     Inherits MainWindowTest
 

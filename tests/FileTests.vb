@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Text
 Imports Bradanex.TableEditor
 
-''' <summary>J10 and J11: opening and saving CSV and XML files through TEFileForm.</summary>
+''' <summary>Opening and saving CSV and XML files through TEFileForm.</summary>
 Public Class FileTests
     Inherits MainWindowTest
 

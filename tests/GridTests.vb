@@ -1,6 +1,6 @@
 Imports Bradanex.TableEditor
 
-''' <summary>J12 to J15: the grid of a tab, on a table read from a CSV file.</summary>
+''' <summary>The grid of a tab, on a table read from a CSV file.</summary>
 Public Class GridTests
     Inherits MainWindowTest
 

@@ -31,7 +31,7 @@ Friend Class SettingsScope
     End Sub
 End Class
 
-''' <summary>J2 and J3: the settings file and the log.</summary>
+''' <summary>The settings file and the log.</summary>
 Public Class SettingsTests
 
     <Fact>

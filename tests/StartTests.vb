@@ -1,6 +1,6 @@
 Imports Bradanex.TableEditor
 
-''' <summary>J1: the program starts as My.Application starts it.</summary>
+''' <summary>The program starts as My.Application starts it.</summary>
 Public Class StartTests
 
     ' Runs the Startup event and OnCreateMainForm as WindowsFormsApplicationBase.Run does.

@@ -1,7 +1,7 @@
 Imports System.IO
 Imports Bradanex.TableEditor
 
-''' <summary>J17 to J19: the window menu, the version dialog and quitting.</summary>
+''' <summary>The window menu, the version dialog and quitting.</summary>
 Public Class WindowTests
     Inherits MainWindowTest
 
