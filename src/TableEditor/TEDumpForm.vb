@@ -96,21 +96,21 @@ Public Class TEDumpForm
     End Sub
 
     Private Sub eRtb_Conts_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles eRtb_Conts.KeyDown
-        Dim digit As Integer = 0
+        Dim pageDelta As Integer = 0
 
         If e.KeyCode = Keys.PageDown Then
-            digit = 1
+            pageDelta = 1
         ElseIf e.KeyCode = Keys.PageUp Then
-            digit = -1
+            pageDelta = -1
         ElseIf e.KeyCode = Keys.Home Then
-            digit = -eVsb_Page.Value
+            pageDelta = -eVsb_Page.Value
         ElseIf e.KeyCode = Keys.End Then
             ' Example: on value 2 of 10 pages, this gives 9 - 2 = 7, which lands on the last page.
-            digit = eAllPagesNum - 1 - eVsb_Page.Value
+            pageDelta = eAllPagesNum - 1 - eVsb_Page.Value
         End If
 
-        If digit <> 0 Then
-            Dim pg As Integer = eVsb_Page.Value + digit
+        If pageDelta <> 0 Then
+            Dim pg As Integer = eVsb_Page.Value + pageDelta
             ' An out-of-range target leaves the key unhandled.
             If pg >= 0 AndAlso pg < eAllPagesNum Then
                 eVsb_Page.Value = pg

@@ -274,10 +274,10 @@ Public Class TEFileForm
     ''' コードページコンボ変更
     ''' </summary>
     Private Sub eCmb_CodePage_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles eCmb_CodePage.SelectedIndexChanged
-        Dim cmpWk As String = CType(sender, ComboBox).Text
+        Dim codePageWk As String = CType(sender, ComboBox).Text
         ' The typed text is passed through Tag so that the radio handler parses it like the fixed
         ' buttons.
-        Me.eRdo_CodePage.Tag = cmpWk
+        Me.eRdo_CodePage.Tag = codePageWk
         Me.eRdo_Csv_CheckedChanged(Me.eRdo_CodePage, e)
     End Sub
 

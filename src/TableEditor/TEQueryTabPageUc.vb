@@ -1253,12 +1253,12 @@ Public Partial Class TEQueryTabPageUc
         Static sColms() As String = {vbTab}
         Dim rcnt As Integer = 0
 
-        Dim lfSplitValid As Boolean = _
+        Dim forCsvFile As Boolean = _
             (Not eData.FileInfo Is Nothing) AndAlso _
             (eData.FileInfo.FileFormat = TEConst.FileFormat.CSV)
 
         Dim dataIsString As Boolean = (TypeOf data Is String)
-        Dim stackOver As Boolean = False
+        Dim allOkPressed As Boolean = False
 
         ' 貼り付け処理中に新規行の id を無効に
         DataGridView1.AllowUserToAddRows = False
@@ -1339,14 +1339,14 @@ Public Partial Class TEQueryTabPageUc
                 Try
                     ' When the tab holds a CSV file, Byte[] values are stored as Nothing.
                     drCopy.Item(colName) = IIf( _
-                        (lfSplitValid) AndAlso _
+                        (forCsvFile) AndAlso _
                         (colObj.GetType().ToString = "System.Byte[]"), Nothing, _
                         colObj _
                     )
                 Catch ex As Exception
                     ' The second button, "すべてOK", returns Cancel and silences further error
                     ' dialogs for the rest of this call. Failed fields are skipped either way.
-                    If Not stackOver Then
+                    If Not allOkPressed Then
                         Dim btns As String() = {"OK", "すべてOK"}
                         Dim tif As New TEInfoForm(btns)
                         tif.Text = "セル入力"
@@ -1357,7 +1357,7 @@ Public Partial Class TEQueryTabPageUc
 
                         If tif.DialogResult = DialogResult.Cancel Then
                             ' "すべてOK" 押下
-                            stackOver = True
+                            allOkPressed = True
                         End If
                     End If
                 End Try

@@ -349,11 +349,11 @@ Namespace Util
             Dim i As Integer, j As Integer = 0
             Dim zCode As Integer = 0
             ' SJIS漢字コード数
-            Dim sjFont As Integer = 0
+            Dim sjCount As Integer = 0
             ' EUC漢字コード数
-            Dim eucFont As Integer = 0
+            Dim eucCount As Integer = 0
             ' UTF-8漢字コード数
-            Dim utfFont As Integer = 0
+            Dim utfCount As Integer = 0
 
             ' ユニコード判定
             For i = 0 To max - 1
@@ -431,7 +431,7 @@ Namespace Util
                     ((&HE0 <= c1) AndAlso (c1 <= &HFC))) AndAlso _
                     (((&H40 <= c2) AndAlso (c2 <= &H7E)) OrElse _
                     ((&H80 <= c2) AndAlso (c2 <= &HFC)))) Then
-                    sjFont += 2
+                    sjCount += 2
                     i += 1
                 End If
             Next
@@ -446,12 +446,12 @@ Namespace Util
                 If ((((&HA1 <= c1) AndAlso (c1 <= &HFE)) AndAlso _
                     ((&HA1 <= c2) AndAlso (c2 <= &HFE)))) OrElse _
                     (((&H8E = c1) AndAlso ((&HA1 <= c2) AndAlso (c2 <= &HDF)))) Then
-                    eucFont += 2
+                    eucCount += 2
                     i += 1
                 ElseIf (max - 2 > i AndAlso (&H8E = c1) AndAlso _
                     ((&HA1 <= c2) AndAlso (c2 <= &HFE)) AndAlso _
                     ((&HA1 <= byts(i + 2)) AndAlso (byts(i + 2) <= &HFE))) Then
-                    eucFont += 3
+                    eucCount += 3
                     i += 2
                 End If
             Next
@@ -463,22 +463,22 @@ Namespace Util
 
                 If ((((&HC0 <= c1) AndAlso (c1 <= &HDF)) AndAlso _
                             ((&H80 <= c2) AndAlso (c2 <= &HBF)))) Then
-                    utfFont += 2
+                    utfCount += 2
                     i += 1
                 ElseIf (max - 2 > i AndAlso (((&HE0 <= c1) AndAlso (c1 <= &HEF)) AndAlso _
                     ((&H80 <= c2) AndAlso (c2 <= &HBF)) AndAlso _
                     ((&H80 <= byts(i + 2)) AndAlso (byts(i + 2) <= &HBF)))) Then
-                    utfFont += 3
+                    utfCount += 3
                     i += 2
                 End If
             Next
 
 
-            If eucFont > sjFont AndAlso eucFont > utfFont Then
+            If eucCount > sjCount AndAlso eucCount > utfCount Then
                 Return System.Text.Encoding.GetEncoding(51932)
-            ElseIf sjFont > eucFont AndAlso sjFont > utfFont Then
+            ElseIf sjCount > eucCount AndAlso sjCount > utfCount Then
                 Return System.Text.Encoding.GetEncoding(932)
-            ElseIf utfFont > eucFont AndAlso utfFont > sjFont Then
+            ElseIf utfCount > eucCount AndAlso utfCount > sjCount Then
                 Return System.Text.Encoding.UTF8
             End If
 
